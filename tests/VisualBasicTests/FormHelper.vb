@@ -1,0 +1,59 @@
+' Test helpers: run a job inside a form's own message loop, find its controls by name, and answer
+' the message boxes a job shows.
+Imports System.Runtime.ExceptionServices
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module FormHelper
+
+    ''' <summary>Shows the form in a message loop of its own, runs the job once it is shown, then closes it.</summary>
+    Public Sub RunForm(form As Form, job As Action)
+        Dim failure As ExceptionDispatchInfo = Nothing
+        AddHandler form.Shown, Sub() form.BeginInvoke(Sub()
+                                                          Try
+                                                              job()
+                                                          Catch ex As Exception
+                                                              failure = ExceptionDispatchInfo.Capture(ex)
+                                                          Finally
+                                                              form.Close()
+                                                          End Try
+                                                      End Sub)
+        Application.Run(form)
+        failure?.Throw()
+    End Sub
+
+    Public Function Ctl(Of T As Control)(form As Form, name As String) As T
+        Return CType(form.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Clicks a button as a user does: it takes the focus first.</summary>
+    Public Sub Click(button As Control)
+        button.Focus()
+        CType(button, IButtonControl).PerformClick()
+    End Sub
+
+    ''' <summary>Clicks a button while a timer answers each message box with the given result; returns the texts shown.</summary>
+    Public Function ClickAnswering(button As Button, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
+        Return Answering(Sub() Click(button), answer)
+    End Function
+
+    Public Function Answering(job As Action, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           shown.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                           f.DialogResult = answer
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            job()
+        Finally
+            timer.Dispose()
+        End Try
+        Return shown
+    End Function
+End Module
