@@ -236,7 +236,8 @@ namespace DI_FILE_NAME2 {
 namespace PATH_NAME {
     internal class PATH_NAMERunner11 : RegexRunner {
 
-        private const string WordClass = "";
+        private const string WordClass = "\0\0\n\0\u0002\u0004\u0005\u0003\u0001\u0006\t\u0013\0";
+        private const string FirstCharClass = "\0\u0002\n !\0\u0002\u0004\u0005\u0003\u0001\u0006\t\u0013\0";
 
         private enum Step {
             Start,
@@ -503,7 +504,7 @@ namespace PATH_NAME {
                 bool found = false;
                 while (true) {
                     remaining--;
-                    if (CharInClass(text[pos++], WordClass)) {
+                    if (CharInClass(text[pos++], FirstCharClass)) {
                         found = true;
                         break;
                     }
