@@ -23,6 +23,23 @@ namespace RegexLibraryTests
         [InlineData(typeof(CLASS_NAME.CLASS_NAME), "com.amazonaws.http. org/apache/ee/", "java.util.concurrent.x", "com.lang.services", "java.util.concurrent")]
         [InlineData(typeof(DI_FILE_NAME2.DI_FILE_NAME2), "a*.log b[1]**.LOG", "file*.Log", "x*.lo", "*.log", "a.b_c-d*.logx")]
         [InlineData(typeof(PATH_NAME.PATH_NAME), @"C:\dir\ ", "x", "", @" C:\dir\", "\n C:\\dir\\", @"copy C:\a\b\ to D:\c\", @"C:\Users\me\")]
+        [InlineData(typeof(App.SmtpOkReply.SmtpReplyRegex), "postfix/smtp[9]: 250 2.1.5 <user@example.com> ok", "250 2.0.0 <a>b> c>", "250 2.0 <a>", "2250 250 1.2.3 <x> 250 1.2.34 <y> 250 0.0.0 <z>", "250 2.0.0 <>", "250 2.0.0 < a>", "250 2.0.0 <a", "25")]
+        [InlineData(typeof(ClientAddressParsing.ClientAddressRegex), "client=mail.example.com[192.168.10.20] client=x[::1]", "client=unknown[1.2.3.4", "client= [1.2.3]")]
+        [InlineData(typeof(ConnectFromParsing.ConnectFromRegex), "established from h[::1] connect from mx[10.0.0.1]", "connect from x[1.2", "connect  from x[1.2.3]")]
+        [InlineData(typeof(NameServiceErrors.NameServiceErrorRegex), "Name service error for name=mx.example.com type=A")]
+        [InlineData(typeof(MailBounces.BouncedHostRegex), @"status=bounced (host mx said) status=bounced \host x\")]
+        [InlineData(typeof(MessageId.MessageIdRegex), "Message-ID: <a@b> x <c@d>")]
+        [InlineData(typeof(OpenDmarc.OpenDmarcRegex), "opendmarc[12]: ABC123: example.com pass")]
+        [InlineData(typeof(ArrowAddress.ArrowAddressRegex), "<a@b> -> <c@d>")]
+        [InlineData(typeof(MailRejectLog.MailRejectRegex), @"NOQUEUE: reject: RCPT from x[[\]:25: 554 5.7.1 <x@y.z>: Relay denied")]
+        [InlineData(typeof(MessageIdUppercase.MessageIdColonRegex), "Message-ID: <a@b.c>")]
+        [InlineData(typeof(MessageIdLowercase.MessageIdEqualsRegex), "message-id=<a@b.c>")]
+        [InlineData(typeof(App.Matching.RecordPatternRegex), "2023 - Mail abc def")]
+        [InlineData(typeof(MailLog.Recipient.RecipientRegex), "to=<a@b>")]
+        [InlineData(typeof(MailLog.Sender.SenderRegex), "from=<a@b>")]
+        [InlineData(typeof(MailLog.User.UserRegex), "user=<a>")]
+        [InlineData(typeof(Mail.Relay.RelayRegex), "relay=mx[1.2.3.4]:25")]
+        [InlineData(typeof(Mail.Helo.HeloRegex), "helo=<mx>")]
         public void SameAsOwnPattern(Type type, params string[] inputs)
         {
             var cls = (Regex)Activator.CreateInstance(type);
