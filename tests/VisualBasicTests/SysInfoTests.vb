@@ -17,6 +17,17 @@ Public Class SysInfoTests
     End Sub
 
     <Fact>
+    Public Sub TheReportShowsThisMachine()
+        Dim form As New frmSystemInfo
+        RunForm(form, Sub()
+                          Dim report = Ctl(Of TextBox)(form, "SysInfoText").Text
+                          Assert.Contains("User name             = " & Environment.UserName & vbCrLf, report)
+                          Assert.Contains("Computer name         = " & Environment.MachineName & vbCrLf, report)
+                          Assert.Contains("Number of processors  = " & Environment.ProcessorCount & vbCrLf, report)
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ComponentsListsTheDatabaseClassesOfTheRegistry()
         Dim id = "{" & Guid.NewGuid().ToString() & "}"
         Using key = Registry.ClassesRoot.CreateSubKey("CLSID\" & id)
