@@ -1,5 +1,6 @@
 ' Test helpers: run a job inside a form's own message loop, find its controls by name, and answer
 ' the message boxes a job shows.
+Imports System.Diagnostics
 Imports System.Runtime.ExceptionServices
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -21,6 +22,19 @@ Public Module FormHelper
         Application.Run(form)
         failure?.Throw()
     End Sub
+
+    ''' <summary>Starts a built program under this display and clicks its control with the given text (the newest
+    ''' window of that name), as a user's mouse does, until the program ends or a minute has passed.</summary>
+    Public Function StartAndClick(exe As String, controlText As String) As Process
+        Dim program = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
+        For attempt = 1 To 30
+            Dim search = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ""^" & controlText & "$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim ids = search.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            If ids.Length > 0 Then Process.Start("xdotool", "mousemove --window " & ids.Max(Function(id) CLng(id)) & " 10 10 click 1").WaitForExit(10000)
+            If program.WaitForExit(2000) Then Exit For
+        Next
+        Return program
+    End Function
 
     Public Function Ctl(Of T As Control)(form As Form, name As String) As T
         Return CType(form.Controls.Find(name, True)(0), T)

@@ -65,4 +65,11 @@ Public Class SysInfoTests
             Directory.Delete(temp, True)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ExitEndsTheProgram()
+        Dim program = StartAndClick(GetType(frmSystemInfo).Assembly.Location, "Exit")
+        Assert.True(program.HasExited)
+        Assert.Equal(0, program.ExitCode)
+    End Sub
 End Class
