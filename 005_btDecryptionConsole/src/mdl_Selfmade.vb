@@ -311,6 +311,8 @@ Module mdl_Selfmade
         End Try
     End Sub
 
+    Private Declare Function SetPriorityClass Lib "kernel32" (ByVal hProcess As IntPtr, ByVal dwPriorityClass As Integer) As Boolean
+
     ''' <summary>
     ''' sets process priority
     ''' </summary>
