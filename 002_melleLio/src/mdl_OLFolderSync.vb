@@ -662,7 +662,7 @@ Module mdl_OLFolderSync
         LMC.Factor2 = LicFactor2
         LMC.LicenceFile = LicFileName
         LMC.ApplName = Application.ProductName
-        ReturnValue = LMC.GenLicence(Check)
+        ReturnValue = LMC.GenLicence(Check, DebugOutputOn)
 
         If DevEnviron Then ReturnValue = 0
         If ReturnValue = 0 Then

@@ -415,7 +415,7 @@ Public Class LMC
         ElseIf CShort(mMatchType) = 1 Then
             mVolSerialNo = VolInfos.VolSerialNo
         ElseIf CShort(mMatchType) = 2 Then
-            mVolSerialNo = WmiInfo.GetCPUData(".")
+            mVolSerialNo = WmiInfo.GetCPUData(4, ".")
         ElseIf CShort(mMatchType) = 3 Then
             mVolSerialNo = WmiInfo.MACAddress
         ElseIf CShort(mMatchType) = 4 Then
@@ -429,7 +429,7 @@ Public Class LMC
         If mLicenceType = "" Then mLicenceType = 0
         If Me.mMatchType = "" Then Me.mMatchType = 0
 
-        Sys.WinVer(Major, Minor, Os)
+        Sys.WinVer(Major, Minor, Os, "")
         If Os = "Windows 7" Or Os = "Windows Vista" Or
         Os = "Windows XP" Or Os = "Windows 2000" Or
         Os = "Windows 10" Or InStr(Os, "WinNT") <> 0 Then
@@ -502,7 +502,7 @@ Public Class LMC
         For k = 1 To NoOfTimes
 
             Left = VB.Left(LizenzNr, Len(LizenzNr) \ 2)
-            Right = Mid(LizenzNr, Len(Left) + 1)
+            Right = VB.Mid(LizenzNr, Len(Left) + 1)
             'At this point the left and the right part must have the same
             '(maximum) length to be mixed and reconstructed back properly
             Left = New String("0"c, Len(MaxStringLen(Left, Right))) & Left
@@ -514,9 +514,9 @@ Public Class LMC
             LizenzNr = ""
 
             For i = 1 To Len(MaxStringLen(Left, Right))
-                LizenzNr = LizenzNr & Mid(Left, i, 1)
+                LizenzNr = LizenzNr & VB.Mid(Left, i, 1)
 
-                LizenzNr = LizenzNr & Mid(Right, i, 1)
+                LizenzNr = LizenzNr & VB.Mid(Right, i, 1)
 
             Next i
 
@@ -562,7 +562,7 @@ Public Class LMC
         While PathName <> ""
             If InStr(PathName, ":") > 0 Then
                 WorkingDrive = VB.Left(PathName, InStr(PathName, ":") + 1)
-                PathName = Mid(PathName, InStr(PathName, ":" + System.IO.Path.DirectorySeparatorChar) + 2)
+                PathName = VB.Mid(PathName, InStr(PathName, ":" + System.IO.Path.DirectorySeparatorChar) + 2)
 
                 If Directory.Exists(WorkingDrive) Then
                     ChDir((WorkingDrive))
@@ -574,7 +574,7 @@ Public Class LMC
             If WorkingDrive <> "" Then
                 If InStr(PathName, System.IO.Path.DirectorySeparatorChar) > 0 Then
                     WorkingDrive = VB.Left(PathName, InStr(PathName, System.IO.Path.DirectorySeparatorChar) - 1)
-                    PathName = Mid(PathName, InStr(PathName, System.IO.Path.DirectorySeparatorChar) + 1)
+                    PathName = VB.Mid(PathName, InStr(PathName, System.IO.Path.DirectorySeparatorChar) + 1)
                 Else
                     WorkingDrive = PathName
                     PathName = ""
