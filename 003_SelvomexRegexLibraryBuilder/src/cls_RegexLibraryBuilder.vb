@@ -16,7 +16,7 @@ Public NotInheritable Class cls_RegexLibraryBuilder
             Return _regexs
         End Get
         Set(value As cls_RegexCompilationInfoCollection)
-            If Regexs Is Nothing OrElse Regexs.Count = 0 Then
+            If value Is Nothing OrElse value.Count = 0 Then
                 Throw New ArgumentException("RegexCompilationInfoCollection cannot be null or empty!")
             End If
             _regexs = value
@@ -84,6 +84,8 @@ Public NotInheritable Class cls_RegexLibraryBuilder
         Try
             'Compile
             Regex.CompileToAssembly(_regexs.ToArray(), _assemblyName)
+        Catch ex As PlatformNotSupportedException
+            RegexCompiler.CompileToAssembly(_regexs.ToArray(), _assemblyName)
         Catch ex As Exception
             ' Only the message is kept, so callers see InvalidOperationException whatever the
             ' compiler threw.

@@ -172,8 +172,9 @@ Public Class frm_RegexLibraryBuilder
 
 
     Private Sub frm_RegexLibraryBuilder_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing the form ends the whole application through Application.Exit.
-        btnExit_Click(sender, e)
+        ' Closing the form ends the whole application through Application.Exit, which closes the
+        ' form once more (Mono raises this event again, without stopping the repetition).
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then btnExit_Click(sender, e)
     End Sub
 
 
@@ -333,9 +334,9 @@ Public Class frm_RegexLibraryBuilder
         l_Dialog.InitialDirectory = fnc_SyncOLrecords.RuleFilesFolder
         If l_Dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             libraryBuilder_IniLoaded(l_Dialog.FileName, cmbLanguage)
-            ' The whole path is upper-cased before replacing. Example: "c:\rules\web.ini" becomes
-            ' "C:\RULES\WEB.dll". Any ".INI" inside a folder name is replaced as well.
-            txtAssemblyFileName.Text = Replace(l_Dialog.FileName.ToUpper, ".INI", ".dll")
+            ' ".INI" is replaced in any case, the path keeps its own. Example: "c:\rules\web.ini"
+            ' becomes "c:\rules\web.dll". Any ".INI" inside a folder name is replaced as well.
+            txtAssemblyFileName.Text = Replace(l_Dialog.FileName, ".INI", ".dll", Compare:=CompareMethod.Text)
             ' An INI load always starts the version at 1.0.0.0.
             txtAssemblyVersion.Text = "1.0.0.0"
         End If
@@ -380,9 +381,11 @@ Public Class frm_RegexLibraryBuilder
 
             _libraryBuilder.AssemblyName.Version = New Version(txtAssemblyVersion.Text)
             _libraryBuilder.AssemblyName.Name = Path.GetFileNameWithoutExtension(txtAssemblyFileName.Text)
-            ' The library is built in the startup folder and moved afterwards. Example: target
-            ' D:\Rules\web.dll is built as <StartupPath>\web.dll, then moved to D:\Rules.
+            ' The library is built in the current directory, made the startup folder here, and moved
+            ' afterwards. Example: target D:\Rules\web.dll is built as <StartupPath>\web.dll, then
+            ' moved to D:\Rules.
             _libraryBuilder.AssemblyName.CodeBase = Path.GetDirectoryName(txtAssemblyFileName.Text)
+            Directory.SetCurrentDirectory(Application.StartupPath)
             _libraryBuilder.SaveRegexLibrary()
 
             ' Delete Rule file if it exists - Replace by moving the file that has been created in the startup folder

@@ -22,9 +22,10 @@ Module mdl_OLFolderSync
 
         Dim e As String = ""
 
-        ' The startup path must contain a BIN folder: C:\TOOL\BIN\DEBUG gives C:\TOOL. Without
-        ' one, InStr returns 0 and Left is called with -1, which throws.
-        e = Left(GetStartupPath, InStr(GetStartupPath, System.IO.Path.DirectorySeparatorChar & "BIN") - 1)
+        ' The startup path must contain a BIN folder, in any case: C:\Tool\bin\Debug gives C:\Tool,
+        ' in its own case, as file names are case-sensitive outside Windows. Without one, InStr
+        ' returns 0 and Left is called with -1, which throws.
+        e = Left(Application.StartupPath(), InStr(GetStartupPath, System.IO.Path.DirectorySeparatorChar & "BIN") - 1)
 
         Return e
 

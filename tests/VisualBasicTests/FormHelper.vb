@@ -24,13 +24,22 @@ Public Module FormHelper
     End Sub
 
     ''' <summary>Starts a built program under this display and clicks its control with the given text (the newest
-    ''' window of that name), as a user's mouse does, until the program ends or a minute has passed.</summary>
-    Public Function StartAndClick(exe As String, controlText As String) As Process
+    ''' window of that name; or at the given shares of that window's width and height), as a user's mouse does,
+    ''' until the program ends or a minute has passed.</summary>
+    Public Function StartAndClick(exe As String, controlText As String, Optional shareX As Double = 0, Optional shareY As Double = 0) As Process
         Dim program = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
         For attempt = 1 To 30
             Dim search = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ""^" & controlText & "$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim ids = search.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
-            If ids.Length > 0 Then Process.Start("xdotool", "mousemove --window " & ids.Max(Function(id) CLng(id)) & " 10 10 click 1").WaitForExit(10000)
+            If ids.Length > 0 Then
+                Dim window = ids.Max(Function(id) CLng(id)), at = " 10 10"
+                If shareX > 0 Then
+                    Dim geometry = Process.Start(New ProcessStartInfo("xdotool", "getwindowgeometry --shell " & window) With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+                    Dim size = Function(key As String) CInt(Text.RegularExpressions.Regex.Match(geometry, key & "=(\d+)").Groups(1).Value)
+                    at = " " & CInt(size("WIDTH") * shareX) & " " & CInt(size("HEIGHT") * shareY)
+                End If
+                Process.Start("xdotool", "mousemove --window " & window & at & " click 1").WaitForExit(10000)
+            End If
             If program.WaitForExit(2000) Then Exit For
         Next
         Return program
