@@ -69,7 +69,7 @@ Partial Public Class frm_LogFileAnonymizer
         MsgBox(msg)
     End Sub
 
-    Private Sub btnApplyLanguage_Click(sender As Object, e As EventArgs)
+    Private Sub btnApplyLanguage_Click(sender As Object, e As EventArgs) Handles btnApplyLanguage.Click
         Dim li As cls_CultureInfoDisplayItem = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
         ' The form language is switched before the menu text is reloaded, so the menus follow the
@@ -88,7 +88,7 @@ Partial Public Class frm_LogFileAnonymizer
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
     End Sub
 
-    Sub PlaceFilename(e As DragEventArgs, txt As System.Windows.Controls.TextBox)
+    Sub PlaceFilename(e As DragEventArgs, txt As TextBox)
         Dim files() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
         txt.Text = CStr(files(0))
     End Sub
@@ -114,39 +114,39 @@ Partial Public Class frm_LogFileAnonymizer
         End If
 
     End Sub
-    Private Sub txtLogFileFolder_DragDrop(sender As Object, e As DragEventArgs)
+    Private Sub txtLogFileFolder_DragDrop(sender As Object, e As DragEventArgs) Handles txtLogFileFolder.DragDrop
         PlaceFoldername(e, sender)
     End Sub
 
-    Private Sub txtLogFileFolder_DragEnter(sender As Object, e As DragEventArgs)
+    Private Sub txtLogFileFolder_DragEnter(sender As Object, e As DragEventArgs) Handles txtLogFileFolder.DragEnter
         ControlEffects(e)
     End Sub
 
-    Private Sub txtAnonymizedLogFileFolder_DragDrop(sender As Object, e As DragEventArgs)
+    Private Sub txtAnonymizedLogFileFolder_DragDrop(sender As Object, e As DragEventArgs) Handles txtAnonymizedLogFileFolder.DragDrop
         PlaceFoldername(e, sender)
     End Sub
 
-    Private Sub txtAnonymizedLogFileFolder_DragEnter(sender As Object, e As DragEventArgs)
+    Private Sub txtAnonymizedLogFileFolder_DragEnter(sender As Object, e As DragEventArgs) Handles txtAnonymizedLogFileFolder.DragEnter
         ControlEffects(e)
     End Sub
 
-    Private Sub txtBackupLogFileFolder_DragDrop(sender As Object, e As DragEventArgs)
+    Private Sub txtBackupLogFileFolder_DragDrop(sender As Object, e As DragEventArgs) Handles txtBackupLogFileFolder.DragDrop
         PlaceFoldername(e, sender)
     End Sub
 
-    Private Sub txtBackupLogFileFolder_DragEnter(sender As Object, e As DragEventArgs)
+    Private Sub txtBackupLogFileFolder_DragEnter(sender As Object, e As DragEventArgs) Handles txtBackupLogFileFolder.DragEnter
         ControlEffects(e)
     End Sub
 
-    Private Sub txtZIPfolder_DragDrop(sender As Object, e As DragEventArgs)
+    Private Sub txtZIPfolder_DragDrop(sender As Object, e As DragEventArgs) Handles txtZIPfolder.DragDrop
         PlaceFoldername(e, sender)
     End Sub
 
-    Private Sub txtZIPfolder_DragEnter(sender As Object, e As DragEventArgs)
+    Private Sub txtZIPfolder_DragEnter(sender As Object, e As DragEventArgs) Handles txtZIPfolder.DragEnter
         ControlEffects(e)
     End Sub
 
-    Private Sub cmbRuleName_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbRuleName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbRuleName.SelectedIndexChanged
         Dim cls As New cls_SelfmadeClass
         Dim li As cls_CultureInfoDisplayItem = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
@@ -183,15 +183,15 @@ Partial Public Class frm_LogFileAnonymizer
         End If
     End Sub
 
-    Private Sub btnRuleSetChecks_Click(sender As Object, e As EventArgs)
+    Private Sub btnRuleSetChecks_Click(sender As Object, e As EventArgs) Handles btnRuleSetChecks.Click
         SetClearCheckedListBox(clbRuleLines, True)
     End Sub
 
-    Private Sub btnRuleClearChecks_Click(sender As Object, e As EventArgs)
+    Private Sub btnRuleClearChecks_Click(sender As Object, e As EventArgs) Handles btnRuleClearChecks.Click
         SetClearCheckedListBox(clbRuleLines, False)
     End Sub
 
-    Private Sub btnLoadData_Click(sender As Object, e As EventArgs)
+    Private Sub btnLoadData_Click(sender As Object, e As EventArgs) Handles btnLoadData.Click
         Dim fb As New FolderBrowserDialog
         Dim li As cls_CultureInfoDisplayItem = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim rc As Boolean
@@ -212,23 +212,23 @@ Partial Public Class frm_LogFileAnonymizer
         StoreDebugInfoFile("SUB: btnLoadData_Click - ", "Log File Folder: " & txtLogFileFolder.Text, "", "", "", "")
     End Sub
 
-    Private Sub txtLogFileFolder_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtLogFileFolder_TextChanged(sender As Object, e As EventArgs) Handles txtLogFileFolder.TextChanged
         Dim cls As New cls_SelfmadeClass
         ' Every keystroke rewrites this key, so partial paths are stored while typing.
         cls.PutKeyInSYSDirect("General", "LastLogFileFolder", txtLogFileFolder.Text, IniFileName)
     End Sub
 
-    Private Sub txtAnonymizedLogFileFolder_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtAnonymizedLogFileFolder_TextChanged(sender As Object, e As EventArgs) Handles txtAnonymizedLogFileFolder.TextChanged
         Dim cls As New cls_SelfmadeClass
         cls.PutKeyInSYSDirect("General", "AnonymizedLogFileFolder", txtAnonymizedLogFileFolder.Text, IniFileName)
     End Sub
 
-    Private Sub txtBackupLogFileFolder_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtBackupLogFileFolder_TextChanged(sender As Object, e As EventArgs) Handles txtBackupLogFileFolder.TextChanged
         Dim cls As New cls_SelfmadeClass
         cls.PutKeyInSYSDirect("General", "BackupLogFileFolder", txtBackupLogFileFolder.Text, IniFileName)
     End Sub
 
-    Private Sub btnStartLogFileAnonymization_Click(sender As Object, e As EventArgs)
+    Private Sub btnStartLogFileAnonymization_Click(sender As Object, e As EventArgs) Handles btnStartLogFileAnonymization.Click, button1.Click
         Dim li As cls_CultureInfoDisplayItem = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
         ' The toggle is set before either run mode starts.

@@ -386,7 +386,7 @@ Partial Public Class frm_LogFileAnonymizer
         Return isValid
     End Function
 
-    Private Sub btnSaveCache_Click(sender As Object, e As EventArgs)
+    Private Sub btnSaveCache_Click(sender As Object, e As EventArgs) Handles btnSaveCache.Click
 
         Dim i As Int16
         Dim FileName As String
@@ -433,7 +433,7 @@ Partial Public Class frm_LogFileAnonymizer
 
 #End Region
 
-    Private Sub btnAbout_Click(sender As Object, e As EventArgs)
+    Private Sub btnAbout_Click(sender As Object, e As EventArgs) Handles btnAbout.Click
 
         Dim info As New AssemblyInfo
         Dim txtData As String
@@ -464,7 +464,7 @@ Partial Public Class frm_LogFileAnonymizer
 
     End Sub
 
-    Private Sub btnExit_Click(sender As Object, e As EventArgs)
+    Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click
 
         Dim mySM As New cls_SelfmadeClass
         Dim Culture As cls_CultureInfoDisplayItem = cmbLanguage.SelectedItem

@@ -17,7 +17,7 @@ Partial Public Class frm_LogFileAnonymizer
     ''' Runs whenever the phrase set changes. An empty name empties the exclusion list instead of
     ''' leaving the previous set's phrases on screen.
     ''' </summary>
-    Private Sub cmbPhrasesName_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbPhrasesName_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbPhrasesName.SelectedIndexChanged
 
         Dim [myClass] As New cls_SelfmadeClass
         ' Status messages are looked up in the culture currently picked in cmbLanguage.
@@ -43,18 +43,18 @@ Partial Public Class frm_LogFileAnonymizer
         End If
     End Sub
 
-    Private Sub btnExclSetChecks_Click(sender As Object, e As EventArgs)
+    Private Sub btnExclSetChecks_Click(sender As Object, e As EventArgs) Handles btnExclSetChecks.Click
         SetClearCheckedListBox(clbExclusionPhrases, True)
     End Sub
 
-    Private Sub btnExclClearChecks_Click(sender As Object, e As EventArgs)
+    Private Sub btnExclClearChecks_Click(sender As Object, e As EventArgs) Handles btnExclClearChecks.Click
         SetClearCheckedListBox(clbExclusionPhrases, False)
     End Sub
 
     ''' <summary>
     ''' Rescans the log folder and reports in the status line whether any files were found.
     ''' </summary>
-    Private Sub btnReloadLogFileFolder_Click(sender As Object, e As EventArgs)
+    Private Sub btnReloadLogFileFolder_Click(sender As Object, e As EventArgs) Handles btnReloadLogFileFolder.Click
 
         Dim CultureInfoItem As cls_CultureInfoDisplayItem = cmbLanguage.SelectedItem
         Dim occurence As Boolean
@@ -80,7 +80,7 @@ Partial Public Class frm_LogFileAnonymizer
     ''' Every tab switch rereads every key below, so values typed on the options page but not saved
     ''' are replaced by the stored ones.
     ''' </summary>
-    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
 
         Dim [myClass] As New cls_SelfmadeClass
         Dim myCrypto As New Crypto

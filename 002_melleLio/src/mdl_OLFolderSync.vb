@@ -16,7 +16,7 @@ Module mdl_OLFolderSync
 
     Public Function GetHOMEPath() As String
         Dim PathHOME As String = ""
-        PathHOME = Microsoft.VisualBasic.Left(GetStartupPath, InStr(GetStartupPath, System.IO.Path.DirectorySeparatorChar & "BIN") - 1)
+        PathHOME = Microsoft.VisualBasic.Left(AppPath, InStr(UCase(AppPath), System.IO.Path.DirectorySeparatorChar & "BIN") - 1)
 
         Return PathHOME
     End Function
@@ -637,7 +637,11 @@ Module mdl_OLFolderSync
 
         If Not LicCheck Then
             appTitle = AddTitle(AAinfo.Product)
-            CreateLicenceTemplate()
+            Try
+                CreateLicenceTemplate()
+            Catch ex As Exception
+                StoreDebugInfoFile("Sub: CheckVersion - Message   : ", ex.Message)
+            End Try
         End If
 
         frm.Text = appTitle

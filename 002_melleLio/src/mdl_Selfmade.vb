@@ -492,6 +492,18 @@ Module mdl_Selfmade
     ' *************************************************************************************************
     ' *** Change the priority of processes. Especially for btOLFolderSync                          ***
     ' *** *********************************************************************************************
+    ' Win32 priority classes of SetPriorityClass (kernel32)
+    Public Enum HighPriority As Integer
+        ABOVE_NORMAL_PRIORITY_CLASS = 32768
+        BELOW_NORMAL_PRIORITY_CLASS = 16384
+        HIGH_PRIORITY_CLASS = 128
+        IDLE_PRIORITY_CLASS = 64
+        NORMAL_PRIORITY_CLASS = 32
+        REALTIME_PRIORITY_CLASS = 256
+    End Enum
+
+    Private Declare Function SetPriorityClass Lib "kernel32" (ByVal hProcess As IntPtr, ByVal dwPriorityClass As Integer) As Boolean
+
     Public Sub SetPriority()
         Dim clsSelfmadeClass As New cls_SelfmadeClass
         Dim monitor As Boolean
