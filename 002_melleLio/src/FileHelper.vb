@@ -18,34 +18,24 @@ Public Class FileHelper
     End Function
 
     ''' <summary>
-    ''' Splits the file at line ends into parts of at most its size / Parts bytes beside it, "name_1.ext",
-    ''' "name_2.ext" .., so the parts keep the extension the log files are listed by. The original stays.
+    ''' Splits the file at line ends into Parts files of as many lines each beside it, "name_1.ext" ..
+    ''' "name_n.ext", so the parts keep the extension the log files are listed by. The original stays.
     ''' </summary>
     Public Sub SplitFile(ByVal FileName As String, ByVal Parts As Short, ByVal pgb As ToolStripProgressBar)
-        Dim PartSize As Long = CLng(Math.Ceiling(New FileInfo(FileName).Length / Parts))
-        Dim PartNo As Short = 0
-        Dim Written As Long = 0
+        Dim LinesPerPart As Long = CLng(Math.Ceiling(File.ReadLines(FileName).LongCount / Parts))
+        Dim LineNo As Long = 0
         Dim Writer As StreamWriter = Nothing
-        Dim Line As String
-        Dim LineSize As Long
 
         pgb.Maximum = Parts
-        Using Reader As New StreamReader(FileName)
-            Line = Reader.ReadLine
-            Do While Line IsNot Nothing
-                LineSize = Reader.CurrentEncoding.GetByteCount(Line & Environment.NewLine)
-                If Writer Is Nothing OrElse (Written > 0 AndAlso Written + LineSize > PartSize) Then
-                    If Writer IsNot Nothing Then Writer.Close()
-                    PartNo += 1S
-                    pgb.Value = Math.Min(PartNo, Parts)
-                    Writer = New StreamWriter(Path.Combine(Path.GetDirectoryName(FileName), Path.GetFileNameWithoutExtension(FileName) & "_" & PartNo & Path.GetExtension(FileName)))
-                    Written = 0
-                End If
-                Writer.WriteLine(Line)
-                Written += LineSize
-                Line = Reader.ReadLine
-            Loop
-        End Using
+        For Each Line As String In File.ReadLines(FileName)
+            If LineNo Mod LinesPerPart = 0 Then
+                If Writer IsNot Nothing Then Writer.Close()
+                pgb.Value = CInt(LineNo \ LinesPerPart) + 1
+                Writer = New StreamWriter(Path.Combine(Path.GetDirectoryName(FileName), Path.GetFileNameWithoutExtension(FileName) & "_" & pgb.Value & Path.GetExtension(FileName)))
+            End If
+            Writer.WriteLine(Line)
+            LineNo += 1
+        Next
         If Writer IsNot Nothing Then Writer.Close()
     End Sub
 

@@ -496,6 +496,8 @@ Partial Public Class frm_LogFileAnonymizer
             End If
         End If
         ' Environment.Exit ends the process at once, so every save has to finish before this line.
+        ' The form is disposed first: under Mono the finalizers of its controls fail once Exit has closed the display.
+        Me.Dispose()
         Environment.Exit(0)
         End
 

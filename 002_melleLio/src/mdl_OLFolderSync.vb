@@ -326,15 +326,15 @@ Module mdl_OLFolderSync
                             tmpExtension = String.Empty
                         End If
 
-                        If My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension).Count > 0 Then
+                        If My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension, "*" & LCase(OSsearchExtension)).Count > 0 Then
 
-                            For Each tmpLogFileName In My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension)
+                            For Each tmpLogFileName In My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension, "*" & LCase(OSsearchExtension))
                                 myExtension = System.IO.Path.GetExtension(tmpLogFileName).ToUpper
                                 i2 = i2 + 1
 
                                 UnZipFile_fromFolder(tmpLogFileName, tmpPath, myExtension)
                                 msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message47", LanguageData.CultureInfo)
-                                WriteStatus(msg & " " & i2.ToString & "/" & My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension).Count.ToString, False)
+                                WriteStatus(msg & " " & i2.ToString & "/" & My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension, "*" & LCase(OSsearchExtension)).Count.ToString, False)
                                 FA_DoEvents()
 
                                 StoreDebugInfoFile("Function: ListLogFiles - ", "Zip File Status: " & RetVal.ToString, "", "", "", "")
