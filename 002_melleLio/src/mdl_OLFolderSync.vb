@@ -326,6 +326,7 @@ Module mdl_OLFolderSync
                             tmpExtension = String.Empty
                         End If
 
+                        ' Both cases of the extension: a file system may tell "arch.zip" from "ARCH.ZIP".
                         If My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension, "*" & LCase(OSsearchExtension)).Count > 0 Then
 
                             For Each tmpLogFileName In My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension, "*" & LCase(OSsearchExtension))
