@@ -16,7 +16,7 @@ Module mdl_OLFolderSync
 
     Public Function GetHOMEPath() As String
         Dim PathHOME As String = ""
-        PathHOME = Microsoft.VisualBasic.Left(GetStartupPath, InStr(GetStartupPath, System.IO.Path.DirectorySeparatorChar & "BIN") - 1)
+        PathHOME = Microsoft.VisualBasic.Left(AppPath, InStr(UCase(AppPath), System.IO.Path.DirectorySeparatorChar & "BIN") - 1)
 
         Return PathHOME
     End Function
@@ -326,15 +326,16 @@ Module mdl_OLFolderSync
                             tmpExtension = String.Empty
                         End If
 
-                        If My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension).Count > 0 Then
+                        ' Both cases of the extension: a file system may tell "arch.zip" from "ARCH.ZIP".
+                        If My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension, "*" & LCase(OSsearchExtension)).Count > 0 Then
 
-                            For Each tmpLogFileName In My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension)
+                            For Each tmpLogFileName In My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension, "*" & LCase(OSsearchExtension))
                                 myExtension = System.IO.Path.GetExtension(tmpLogFileName).ToUpper
                                 i2 = i2 + 1
 
                                 UnZipFile_fromFolder(tmpLogFileName, tmpPath, myExtension)
                                 msg = System.Globalization.cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message47", LanguageData.CultureInfo)
-                                WriteStatus(msg & " " & i2.ToString & "/" & My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension).Count.ToString, False)
+                                WriteStatus(msg & " " & i2.ToString & "/" & My.Computer.FileSystem.GetFiles(tmpPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & OSsearchExtension, "*" & LCase(OSsearchExtension)).Count.ToString, False)
                                 FA_DoEvents()
 
                                 StoreDebugInfoFile("Function: ListLogFiles - ", "Zip File Status: " & RetVal.ToString, "", "", "", "")
@@ -637,7 +638,11 @@ Module mdl_OLFolderSync
 
         If Not LicCheck Then
             appTitle = AddTitle(AAinfo.Product)
-            CreateLicenceTemplate()
+            Try
+                CreateLicenceTemplate()
+            Catch ex As Exception
+                StoreDebugInfoFile("Sub: CheckVersion - Message   : ", ex.Message)
+            End Try
         End If
 
         frm.Text = appTitle
