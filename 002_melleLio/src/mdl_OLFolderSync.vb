@@ -16,7 +16,7 @@ Module mdl_OLFolderSync
 
     Public Function GetHOMEPath() As String
         Dim PathHOME As String = ""
-        PathHOME = Microsoft.VisualBasic.Left(AppPath, InStr(UCase(AppPath), System.IO.Path.DirectorySeparatorChar & "BIN") - 1)
+        PathHOME = Microsoft.VisualBasic.Left(Application.StartupPath, InStr(GetStartupPath, System.IO.Path.DirectorySeparatorChar & "BIN") - 1)
 
         Return PathHOME
     End Function

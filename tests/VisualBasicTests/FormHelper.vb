@@ -45,6 +45,14 @@ Public Module FormHelper
         Return program
     End Function
 
+    Private Declare Function mono_runtime_set_main_args Lib "__Internal" (argc As Integer, argv As String()) As Integer
+
+    ''' <summary>Sets this process's command line, as if the program had been started so (Mono lets a test do it): the
+    ''' programs take HOME (the folder above bin of Application.StartupPath) and their switches from it.</summary>
+    Public Sub SetCommandLine(ParamArray argv As String())
+        mono_runtime_set_main_args(argv.Length, argv)
+    End Sub
+
     Public Function Ctl(Of T As Control)(form As Form, name As String) As T
         Return CType(form.Controls.Find(name, True)(0), T)
     End Function

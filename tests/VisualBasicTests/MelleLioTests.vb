@@ -48,7 +48,13 @@ Public Class MelleLioTests
         Dim form = CType(instance.GetValue(forms), frm_LogFileAnonymizer)
         Dim closing = [Delegate].CreateDelegate(GetType(FormClosingEventHandler), form, "frm_LogFileAnonymizer_FormClosing")
         GetType(Form).GetEvent("FormClosing").RemoveEventHandler(form, closing)
-        RunForm(form, Sub() job(form))
+        Dim before = Environment.GetCommandLineArgs()
+        SetCommandLine(Path.Combine(Home, "bin", "melleLio.exe"))
+        Try
+            RunForm(form, Sub() job(form))
+        Finally
+            SetCommandLine(before)
+        End Try
     End Sub
 
     ''' <summary>A member of the form that is no control (menu items, the timer).</summary>

@@ -10,10 +10,6 @@ Imports Selvomex.RegexLibraryBuilder
 Public Class RegexLibraryBuilderTests
     Implements IDisposable
 
-    ' The program takes HOME (Application.StartupPath) and its switches from the command line, which
-    ' Mono lets the test process set.
-    Private Declare Function mono_runtime_set_main_args Lib "__Internal" (argc As Integer, argv As String()) As Integer
-
     Private ReadOnly home As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
     Private ReadOnly testArgs As String() = Environment.GetCommandLineArgs()
     Private ReadOnly testDir As String = Environment.CurrentDirectory
@@ -34,14 +30,14 @@ Public Class RegexLibraryBuilderTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        mono_runtime_set_main_args(testArgs.Length, testArgs)
+        SetCommandLine(testArgs)
         Environment.CurrentDirectory = testDir
         Directory.Delete(home, True)
     End Sub
 
     Private Sub Start(ParamArray switches As String())
         Dim argv = {Path.Combine(home, "bin", Path.GetFileName(program))}.Concat(switches).ToArray()
-        mono_runtime_set_main_args(argv.Length, argv)
+        SetCommandLine(argv)
     End Sub
 
     ''' <summary>The program's main form: the default instance (My.Forms) its modules write into.</summary>
