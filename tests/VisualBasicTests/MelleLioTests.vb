@@ -7,13 +7,18 @@ Imports melleLio
 ' the form only through it), with HOME = tests/VisualBasicTests/home laid out fresh for each test from 002's
 ' shipped melleLio.ini, rules (with the built rule DLLs) and phrases; never a Licence.INI or Dev.txt.
 Public Class MelleLioTests
-    Private Shared ReadOnly Home As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", ".."))
-    Private Shared ReadOnly Shipped As String = Path.GetFullPath(Path.Combine(Home, "..", "..", "..", "002_melleLio", "src"))
-    Private Shared ReadOnly Ini As String = Path.Combine(Home, "melleLio.ini")
-    Private Shared ReadOnly Logs As String = Path.Combine(Home, "logs")
+    Friend Shared ReadOnly Home As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", ".."))
+    Friend Shared ReadOnly Shipped As String = Path.GetFullPath(Path.Combine(Home, "..", "..", "..", "002_melleLio", "src"))
+    Friend Shared ReadOnly Ini As String = Path.Combine(Home, "melleLio.ini")
+    Friend Shared ReadOnly Logs As String = Path.Combine(Home, "logs")
     Private ReadOnly IniFile As New INIhelper
 
     Public Sub New()
+        LayOutHome()
+    End Sub
+
+    ''' <summary>HOME fresh from 002's shipped files, with log files of its own.</summary>
+    Friend Shared Sub LayOutHome()
         For Each entry In Directory.GetFileSystemEntries(Home).Where(Function(e) Path.GetFileName(e) <> "bin")
             If Directory.Exists(entry) Then Directory.Delete(entry, True) Else File.Delete(entry)
         Next
@@ -41,7 +46,7 @@ Public Class MelleLioTests
     ' --- helpers -------------------------------------------------------------------------------------------
 
     ''' <summary>Runs job in a fresh default instance (Load and Shown run). Closing it would end the test host (btnExit_Click), so that handler is taken off.</summary>
-    Private Shared Sub RunMelleLio(job As Action(Of frm_LogFileAnonymizer))
+    Friend Shared Sub RunMelleLio(job As Action(Of frm_LogFileAnonymizer))
         Dim forms = GetType(frm_LogFileAnonymizer).Assembly.GetType("melleLio.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
         Dim instance = forms.GetType().GetProperty("frm_LogFileAnonymizer")
         instance.SetValue(forms, Nothing)
@@ -58,15 +63,15 @@ Public Class MelleLioTests
     End Sub
 
     ''' <summary>A member of the form that is no control (menu items, the timer).</summary>
-    Private Shared Function Member(Of T)(form As Form, name As String) As T
+    Friend Shared Function Member(Of T)(form As Form, name As String) As T
         Return CType(form.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), T)
     End Function
 
-    Private Shared Sub ShowTab(form As Form, page As String)
+    Friend Shared Sub ShowTab(form As Form, page As String)
         Ctl(Of TabControl)(form, "TabControl1").SelectedTab = Ctl(Of TabPage)(form, page)
     End Sub
 
-    Private Shared Function Items(form As Form, name As String) As String()
+    Friend Shared Function Items(form As Form, name As String) As String()
         Dim list As Object = Ctl(Of ListControl)(form, name)
         Return CType(list.Items, Collections.IEnumerable).Cast(Of Object).Select(Function(i) i.ToString()).ToArray()
     End Function
