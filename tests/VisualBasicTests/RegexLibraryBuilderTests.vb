@@ -22,11 +22,6 @@ Public Class RegexLibraryBuilderTests
         File.WriteAllLines(Path.Combine(home, "melleLio.ini"), {"[General]", "RuleFilesFolder=App.Path/rules", "UseVisualFormResizer=True", "[RegexLib]",
                                                               "RegexNameFilter=^\w+$", "NamespaceFilter=^[A-Z_]+$", "Language=Invariant Language (Invariant Country)"})
         Start()
-        ' Load ends the program while a second process of its name runs (another test project's host).
-        Dim waited = Stopwatch.StartNew()
-        Do While Process.GetProcessesByName(Process.GetCurrentProcess().ProcessName).Length > 1 AndAlso waited.Elapsed.TotalMinutes < 2
-            Threading.Thread.Sleep(200)
-        Loop
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
