@@ -186,7 +186,8 @@ Partial Public Class frm_LogFileAnonymizer
                     'FilterLines
                     'ReplacementLines
 
-                    Dim x As Short = 0
+                    ' Slot 0 stays unused, so rule x is list item x - 1, as the filter loops below read them.
+                    Dim x As Short = 1
                     ' Each rule item has the form "filter ~|~ replacement"; the first item without
                     ' the separator ends the scan, and later items are not read.
                     For Each element As String In clbRuleLines.Items
@@ -352,12 +353,14 @@ Partial Public Class frm_LogFileAnonymizer
                     '--------------------------------------------------------------------------------------------
                     If UseLogFileEncryption = True Then
 
-                        'Add "encrypted" to the filename just prior to the suffix delimiter "."
-                        ZipAnonymizedFileName = Replace(ZipAnonymizedFileName, "_" & LogFileNameAnonymizedSuffix & ".", "_" & LogFileNameAnonymizedSuffix & "_encrypted.")
-
-                        'Encrypt Data before saving
+                        'Encrypt Data before saving: the file written above is replaced by its encrypted data
                         Dim simpleDES As New Simple3Des(LogFileEncryptPassword)
-                        FileLine = simpleDES.EncryptData(FileLine)
+                        FileLine = simpleDES.EncryptData(File.ReadAllText(ZipAnonymizedFileName))
+                        File.Delete(ZipAnonymizedFileName)
+
+                        'Add "encrypted" to the filename just prior to the suffix delimiter "."
+                        ZipAnonymizedFileName = Replace(ZipAnonymizedFileName, LogFileNameAnonymizedSuffix & ".", LogFileNameAnonymizedSuffix & "_encrypted.")
+                        File.WriteAllText(ZipAnonymizedFileName, FileLine & Environment.NewLine)
 
                     End If
 

@@ -247,9 +247,9 @@ Partial Public Class frm_LogFileAnonymizer
                     LogFileStreamReaderContentData = Replace(LogFileStreamReaderContentData, ReplaceDummy, "")
                     ' Encrypt file data
                     If fnc_SyncOLrecords.UseLogFileEncryption = True Then
-                        ' For example, with the suffix anon the file name x_anon.log becomes
-                        ' x_anon_encrypted.log. Without "_anon." in the name it stays unchanged.
-                        LogFileNew = Replace(LogFileNew, "_" & fnc_SyncOLrecords.LogFileNameAnonymizedSuffix & ".", "_" & fnc_SyncOLrecords.LogFileNameAnonymizedSuffix & "_encrypted.")
+                        ' For example, with the suffix _anon the file name x_anon.log becomes
+                        ' x_anon_encrypted.log.
+                        LogFileNew = Replace(LogFileNew, fnc_SyncOLrecords.LogFileNameAnonymizedSuffix & ".", fnc_SyncOLrecords.LogFileNameAnonymizedSuffix & "_encrypted.")
                         Dim myEnc As New Simple3Des(LogFileEncryptPassword)
                         LogFileStreamReaderContentData = myEnc.EncryptData(LogFileStreamReaderContentData)
                     End If
@@ -395,6 +395,7 @@ Partial Public Class frm_LogFileAnonymizer
 
         ' New File Name
         FileName = mdl_OLFolderSync.DetermineCacheFilename(Me.cmbRuleName.Text)
+        System.IO.Directory.CreateDirectory(CacheFileFolder)
 
         ' FreeFile returns a file number not currently in use.
         SchlüsselFiele = FreeFile()

@@ -296,6 +296,12 @@ Partial Public Class frm_LogFileAnonymizer
         End If
     End Sub
 
+    ''' <summary>"Zip Anonymized Files in Folder": the zip job of a run on its own, in place of the zips before.</summary>
+    Private Sub btnZipAnonymizedFiles_Click(sender As Object, e As EventArgs) Handles btnZipAnonymizedFiles.Click
+        DeleteZippedAnonymizedFiles()
+        WriteStatus(CreateZippedAnonymizedFiles(), False)
+    End Sub
+
     ''' <summary>Zips the anonymized folder into ZipFileFolder; returns the zip file's name (without folder).</summary>
     Private Function CreateZippedAnonymizedFiles() As String
         Directory.CreateDirectory(ZipFileFolder)

@@ -63,6 +63,9 @@ Module mdl_OLFolderSync
             If UseExclusionList Then
                 For i As Integer = 0 To clb.Items.Count - 1
                     ActSearchItem = clb.Items(i)
+                    myStartAstrixMatch = False
+                    myEndAstrixMatch = False
+                    myTwoAstrixMatch = False
 
                     If Left(ActSearchItem, 1) = "*" Then
                         myStartAstrixMatch = True
@@ -82,7 +85,7 @@ Module mdl_OLFolderSync
                             myMatch = True
                             Exit For
 
-                        ElseIf (myTwoAstrixMatch Or myStartAstrixMatch Or myEndAstrixMatch) And clb.GetItemChecked(i) And InStr(extrValue, ActSearchItem) = 1 Then
+                        ElseIf clb.GetItemChecked(i) And (myTwoAstrixMatch And InStr(extrValue, ActSearchItem) > 0 Or myStartAstrixMatch And extrValue.EndsWith(ActSearchItem) Or myEndAstrixMatch And InStr(extrValue, ActSearchItem) = 1) Then
                             myMatch = True
                             Exit For
                         End If
@@ -90,7 +93,7 @@ Module mdl_OLFolderSync
                         If ActSearchItem = extrValue Then
                             myMatch = True
                             Exit For
-                        ElseIf (myTwoAstrixMatch Or myStartAstrixMatch Or myEndAstrixMatch) And InStr(extrValue, ActSearchItem) = 1 Then
+                        ElseIf myTwoAstrixMatch And InStr(extrValue, ActSearchItem) > 0 Or myStartAstrixMatch And extrValue.EndsWith(ActSearchItem) Or myEndAstrixMatch And InStr(extrValue, ActSearchItem) = 1 Then
                             myMatch = True
                             Exit For
                         End If
@@ -779,7 +782,7 @@ Module mdl_OLFolderSync
             StrReader = My.Computer.FileSystem.OpenTextFileReader(filename)
             TmpLine = String.Empty
 
-            Do While Not TmpLine = "Cached Value Strings:"
+            Do While TmpLine IsNot Nothing AndAlso TmpLine <> "Cached Value Strings:"
                 TmpLine = StrReader.ReadLine
             Loop
 

@@ -40,8 +40,8 @@ Module fnc_SyncOLrecords
             Password = New btEncryptionClassLibrary.clsEncryption().base64Decode(SuchKeyValue(1))
         End If
 
-        ' melleLio keeps the file name when encrypting (only "_<suffix>." becomes
-        ' "_<suffix>_encrypted."), so the plain text gets ".decrypted" added and never replaces
+        ' melleLio keeps the file name when encrypting (only "<suffix>." becomes
+        ' "<suffix>_encrypted."), so the plain text gets ".decrypted" added and never replaces
         ' the encrypted file; ListSubDirs does not list it again.
         If IO.Directory.Exists(args(0)) Then
             Folder = args(0).TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar

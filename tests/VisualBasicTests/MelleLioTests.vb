@@ -92,7 +92,7 @@ Public Class MelleLioTests
                         Assert.Equal({"Base64", "*.log;*.txt", "geheim"}, {Ctl(Of ComboBox)(form, "cmbObfuscateMethod").Text, Ctl(Of ComboBox)(form, "cmbLogFileExtension").Text, Ctl(Of TextBox)(form, "txtHashPassword").Text})
                         Assert.True(Ctl(Of CheckBox)(form, "chkIgnoreCaseSensitive").Checked)
                         Assert.Equal("ǂ", GetType(frm_LogFileAnonymizer).Assembly.GetType("melleLio.fnc_SyncOLrecords").GetField("ReplacementDummy").GetValue(Nothing))
-                        Assert.Equal(Home & "\logs", Ctl(Of TextBox)(form, "txtLogFileFolder").Text)
+                        Assert.Equal(Home & "/logs", Ctl(Of TextBox)(form, "txtLogFileFolder").Text)
                         Assert.NotEmpty(Items(form, "cmbLanguage"))
                         Assert.Equal(Ctl(Of ComboBox)(form, "cmbLanguage").Text, Key("Language"))
                         Assert.Equal({"AnyApp.ini", "CATEGORYLIST.dll", "DIFILENAME2.dll", "MailLog.dll"}, Items(form, "cmbRuleName").OrderBy(Function(s) s, StringComparer.Ordinal))
