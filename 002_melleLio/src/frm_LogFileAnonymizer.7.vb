@@ -204,6 +204,22 @@ Partial Public Class frm_LogFileAnonymizer
         cls.PutKeyInSYSDirect("Upload", "NextcloudNFS", rdbNextcloudNFS.Checked.ToString, IniFileName)
     End Sub
 
+    ''' <summary>The designer stacks the method groups over each other: the chosen method's group is shown below the top row.</summary>
+    Private Sub cmbUploadMethod_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbUploadMethod.SelectedIndexChanged
+        For Each grp As GroupBox In {grpWebDAV, grpFTP, grpSFTP, grpOneDrive, grpDropbox, grpEmail, grpNextcloud}
+            grp.Location = New Point(4, 28)
+            grp.Visible = (grp.Name = "grp" & cmbUploadMethod.Text)
+        Next
+    End Sub
+
+    ''' <summary>Likewise the Nextcloud NFS and native groups, below their radio buttons.</summary>
+    Private Sub rdbNextcloud_CheckedChanged(sender As Object, e As EventArgs) Handles rdbNextcloudNative.CheckedChanged, rdbNextcloudNFS.CheckedChanged
+        grpNextcloudNative.Location = New Point(8, 68)
+        grpNextcloudNSF.Location = grpNextcloudNative.Location
+        grpNextcloudNative.Visible = rdbNextcloudNative.Checked
+        grpNextcloudNSF.Visible = rdbNextcloudNFS.Checked
+    End Sub
+
     ''' <summary>The Configuration tab into [General] (the keys TabControl1_SelectedIndexChanged reads), then the globals from them.</summary>
     Private Sub btnSaveSettings_Click(sender As Object, e As EventArgs) Handles btnSaveSettings.Click
         Dim cls As New cls_SelfmadeClass
@@ -296,10 +312,13 @@ Partial Public Class frm_LogFileAnonymizer
         End If
     End Sub
 
-    ''' <summary>Zips the anonymized folder into ZipFileFolder; returns the zip file's name (without folder).</summary>
+    ''' <summary>
+    ''' Zips the anonymized folder into ZipFileFolder; returns the zip file's name (without folder). BackupZIP names
+    ''' the zip after the folder's last part, so the "\" of "App.Path\anonymized" becomes this system's separator.
+    ''' </summary>
     Private Function CreateZippedAnonymizedFiles() As String
         Directory.CreateDirectory(ZipFileFolder)
-        Return BackupZIP(1, txtAnonymizedLogFileFolder.Text, ZipFileFolder, ZipCompressionLevel)
+        Return BackupZIP(1, Replace(txtAnonymizedLogFileFolder.Text, "\", Path.DirectorySeparatorChar), ZipFileFolder, ZipCompressionLevel)
     End Function
 
     ''' <summary>

@@ -16,6 +16,7 @@ Module mdl_FTP
             isFsizeOK = fileHelper.CheckFileSizeLimit(pathToUpload & System.IO.Path.DirectorySeparatorChar & fileToUpload, LogFileUploadLimit)
 
             If isFsizeOK = True Then
+                If InStr(url, "/") = 0 Then url &= "/" ' a server without a path: its root folder
                 url = Left(url, InStr(url, "/") - 1) & ":" & port & Mid(url, InStr(url, "/"))
                 If Right(url, 1) <> "/" Then
                     url = url & "/"
@@ -65,6 +66,7 @@ Module mdl_FTP
         Dim li As cls_CultureInfoDisplayItem = CType(frm_LogFileAnonymizer.cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim msgUploaded As String
         Try
+            If InStr(url, "/") = 0 Then url &= "/" ' a server without a path: its root folder
             Dim fHost As String = Left(url, InStr(url, "/") - 1)
             Dim url_remoteTargetPath As String = Mid(url, InStr(url, "/"))
             If Right(url_remoteTargetPath, 1) <> "/" Then
