@@ -69,7 +69,8 @@ Module mdl_WebDAV
 
         webDAVConnect.Method = "PUT"
         webDAVConnect.ContentLength = sizeOfFile
-        webDAVConnect.SendChunked = True
+        ' The length is known and the body buffered: a chunked body lets Mono's HttpWebRequest hang in a form's message loop.
+        webDAVConnect.SendChunked = False
         webDAVConnect.Headers.Add("Translate: f")
         webDAVConnect.AllowWriteStreamBuffering = True
 
