@@ -111,8 +111,8 @@ Friend Class Systeem
         128), VBFixedString(128)>  Dim szCSDVersion as String
     End Structure
     ''' <summary>
-    ''' Both results are in kilobytes. For example, 8 sectors * 512 bytes is 4096 bytes per cluster,
-    ''' and 1,000,000 clusters / 1024 is 976.5625, giving 4,000,000 KB.
+    ''' Both results are in megabytes. For example, 8 sectors * 512 bytes is 4096 bytes per cluster,
+    ''' and 1,000,000 clusters / 1048576 is 0.95367431640625, giving 3,906 MB.
     ''' </summary>
     Sub DriveInfo(ByVal strRoot As String, ByRef lngTotalSpace As Integer, ByRef lngFreeSpace As Integer)
         On Error Resume Next
@@ -129,8 +129,8 @@ Friend Class Systeem
 
         ' GetDiskFreeSpace returns zero on failure, and then both outputs are reported as 0.
         If lngAPIResult <> 0 Then
-            lngTotalSpace = lngSectorsPerCluster * lngBytesPerSector * (intTotalClusters / 1024)
-            lngFreeSpace = lngSectorsPerCluster * lngBytesPerSector * (intFreeClusters / 1024)
+            lngTotalSpace = lngSectorsPerCluster * lngBytesPerSector * (intTotalClusters / 1048576)
+            lngFreeSpace = lngSectorsPerCluster * lngBytesPerSector * (intFreeClusters / 1048576)
         Else
             lngTotalSpace = 0
             lngFreeSpace = 0

@@ -60,7 +60,7 @@ Public Class frmSystemInfo
         ' Each root takes 4 characters, "C:\" plus a null. With three drives, 13 characters are
         ' needed: the first call with 10 returns 13, the retry returns 12, intLoops becomes 9, and
         ' the roots are read at 1, 5 and 9.
-        intLoops = intBufLen - 4
+        intLoops = intDrivesFound - 3
 
         '      Gefundene Drives Auswerten
 
@@ -161,6 +161,7 @@ Public Class frmSystemInfo
         '    Get system stats
         Systeem.FreeMemory(Percent, Total, Free)
         Systeem.SystemInfo(Processor, Number, Active, OEMid)
+        Removable = 0 : Fixed = 0 : CDrom = 0 : Ram = 0 : Network = 0
         Systeem.Drives(Removable, Fixed, CDrom, Ram, Network)
         Systeem.WinVer(Maj, Min, Version, SP)
         ' Only the primary screen is measured.

@@ -63,8 +63,10 @@ DWORD GetSystemDirectoryA(char *buf, DWORD size)
 DWORD GetTempPathA(DWORD size, char *buf)
 {
     char dir[4096];
-    const char *t = getenv("TMPDIR");
-    if (!t || !*t) t = "/tmp";
+    const char *t = getenv("TMP");  /* as Windows: TMP, TEMP, the user's folder, the Windows folder */
+    if (!t || !*t) t = getenv("TEMP");
+    if (!t || !*t) t = getenv("HOME");
+    if (!t || !*t) t = "/";
     snprintf(dir, sizeof dir, "%s%s", t, t[strlen(t) - 1] == '/' ? "" : "/");
     return put(dir, buf, size);
 }
@@ -130,7 +132,7 @@ static int kind(const struct mntent *m)
     return !strncmp(m->mnt_fsname, "/dev/", 5) || !strcmp(m->mnt_dir, "/") ? 3 : 0;
 }
 
-/* The index of the drive a root names ("D:\"; "\" is the root of the one tree, C:), or -1. */
+/* The index of the drive a root names ("D:\"; a root from "\" or "/" is in the one tree, C:), or -1. */
 static int drive(const char *root)
 {
     FILE *f = setmntent("/proc/self/mounts", "r");
@@ -156,7 +158,7 @@ static int drive(const char *root)
             snprintf(types[count++], 32, "%s", m->mnt_type);
         }
     if (f) endmntent(f);
-    if (!root || !strcmp(root, "\\") || !strcmp(root, "/")) return 0;
+    if (!root || root[0] == '\\' || root[0] == '/') return 0;
     i = (root[0] | 32) - 'c';
     return root[0] && root[1] == ':' && (!root[2] || (strchr("\\/", root[2]) && !root[3])) && i >= 0 && i < count ? i : -1;
 }

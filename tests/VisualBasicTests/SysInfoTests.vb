@@ -9,11 +9,40 @@ Public Class SysInfoTests
         RunForm(form, Sub()
                           Dim report = Ctl(Of TextBox)(form, "SysInfoText")
                           Assert.StartsWith("General system information", report.Text)
+                          ' HKEY_CLASSES_ROOT\CLSID as a fresh machine has it after .ci/run (no test's class needed).
                           Click(Ctl(Of Button)(form, "btnListComp"))
+                          Assert.StartsWith("List of registered DB components", report.Text)
                           Click(Ctl(Of Button)(form, "btnSysInfo"))
                           Assert.StartsWith("General system information", report.Text)
                           Assert.Contains("Drive Information", report.Text)
                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ARefreshCountsEachDriveOnceInMegabytesWithTheTempFolderAndVolumeSerial()
+        Dim temp = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Dim before = Environment.GetEnvironmentVariable("TEMP"), beforeTmp = Environment.GetEnvironmentVariable("TMP")
+        Environment.SetEnvironmentVariable("TEMP", temp)
+        Environment.SetEnvironmentVariable("TMP", Nothing)
+        Try
+            Dim form As New frmSystemInfo
+            RunForm(form, Sub()
+                              Dim drives = Function(shown As String) Text.RegularExpressions.Regex.Matches(shown, "drive += (\d+)").Cast(Of Text.RegularExpressions.Match)().Sum(Function(m) CInt(m.Groups(1).Value))
+                              Dim atLoad = drives(Ctl(Of TextBox)(form, "SysInfoText").Text)
+                              Click(Ctl(Of Button)(form, "btnSysInfo"))
+                              Dim report = Ctl(Of TextBox)(form, "SysInfoText").Text
+                              Assert.True(atLoad > 0)
+                              Assert.Equal(atLoad, drives(report))
+                              Assert.Equal(atLoad, Text.RegularExpressions.Regex.Matches(report, "Drive Type +=").Count)
+                              Dim total = CLng(Replace(Text.RegularExpressions.Regex.Match(report, "Total Drive Space += ([\d.]+) MB").Groups(1).Value, ".", ""))
+                              Assert.InRange(total, New DriveInfo("/").TotalSize \ 1048576 - 1, New DriveInfo("/").TotalSize \ 1048576 + 1)
+                              Assert.Contains("Temp folder           = " & temp & "/" & vbCrLf, report)
+                              Assert.DoesNotContain("Volume Serial Number (3)= 0" & vbCrLf, report)
+                          End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("TEMP", before)
+            Environment.SetEnvironmentVariable("TMP", beforeTmp)
+        End Try
     End Sub
 
     <Fact>
