@@ -622,11 +622,13 @@ Public Class frm_RegexLibraryBuilder
         If e.Button = MouseButtons.Left Then
             Dim sourceListView As ListView = DirectCast(sender, ListView)
             ' DoDragDrop blocks until the drop finishes. For a move inside this list, DragDrop has
-            ' already inserted clones, so removing the originals here reorders rows.
+            ' already inserted clones, so removing the originals here reorders rows. The originals
+            ' are taken before the drag: after the drop the inserted clone is the selected row.
+            Dim draggedItems As ListViewItem() = sourceListView.SelectedItems.Cast(Of ListViewItem)().ToArray()
             Dim dde As DragDropEffects = sourceListView.DoDragDrop(sourceListView.SelectedItems, DragDropEffects.Copy Or DragDropEffects.Move)
 
             If dde = DragDropEffects.Move Then
-                For Each itm As ListViewItem In sourceListView.SelectedItems
+                For Each itm As ListViewItem In draggedItems
                     sourceListView.Items.Remove(itm)
                 Next
             End If

@@ -182,6 +182,45 @@ Public Class RegexLibraryBuilderTests
     End Sub
 
     <Fact>
+    Public Sub SaveTakesARuleNamedLikeACSharpKeyword()
+        Dim ini = Path.Combine(home, "melleLio.ini"), library = Path.Combine(home, "rules", "KEYWORDS.dll")
+        File.WriteAllLines(ini, File.ReadAllLines(ini).Select(Function(l) If(l.StartsWith("NamespaceFilter="), "NamespaceFilter=^\w+$", l)))
+        Dim form = MainForm()
+        RunForm(form, Sub()
+                          Add(form, "\d+", "int")
+                          Ctl(Of TextBox)(form, "txtAssemblyFileName").Text = library
+                          Ctl(Of TextBox)(form, "txtAssemblyVersion").Text = "1.0"
+                          Click(Ctl(Of Button)(form, "btnSaveDLL"))
+                          Assert.Equal(Resource("Message15"), Status(form))
+                          ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), library)
+                          Assert.Equal({"int \d+ None"}, Rows(form))
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DraggedRowLandsBeforeTheRowItIsDroppedOnAndKeepsItsPlaceInTheSavedLibrary()
+        Dim form = MainForm(), library = Path.Combine(home, "rules", "MOVED.dll")
+        RunForm(form, Sub()
+                          ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), Path.Combine(home, "rules", "CATEGORYLIST.dll"))
+                          Dim loaded = Rows(form), list = Ctl(Of ListView)(form, "lvRegexs")
+                          Dim at = Function(i As Integer) list.PointToScreen(New Point(20, list.Items(i).Bounds.Top + list.Items(i).Bounds.Height \ 2))
+                          ' A user's drag of the last row onto the second one, by the X server's mouse.
+                          Dim drag = Process.Start(New ProcessStartInfo("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {0} {2} sleep 0.3 mousemove {3} {4} sleep 0.5 mouseup 1",
+                                                                                                at(8).X, at(8).Y, at(8).Y - 10, at(1).X, at(1).Y)) With {.UseShellExecute = False})
+                          While Not drag.HasExited
+                              Application.DoEvents()
+                          End While
+                          Application.DoEvents()
+                          Dim moved = loaded.Take(1).Append(loaded(8)).Concat(loaded.Skip(1).Take(7)).ToList()
+                          Assert.Equal(moved, Rows(form))
+                          Ctl(Of TextBox)(form, "txtAssemblyFileName").Text = library
+                          Click(Ctl(Of Button)(form, "btnSaveDLL"))
+                          ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), library)
+                          Assert.Equal(moved, Rows(form))
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub NewAssemblyTakesTheChosenFileName()
         Dim form = MainForm(), library = Path.Combine(home, "rules", "NEWLIB.dll")
         RunForm(form, Sub()
