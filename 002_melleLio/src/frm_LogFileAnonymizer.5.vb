@@ -497,7 +497,9 @@ Partial Public Class frm_LogFileAnonymizer
             End If
         End If
         ' Environment.Exit ends the process at once, so every save has to finish before this line.
-        ' The form is disposed first: under Mono the finalizers of its controls fail once Exit has closed the display.
+        ' The form and the tray icon are disposed first: under Mono the finalizers of its controls fail once Exit has
+        ' closed the display, and the tray icon's hung the exit (Mono's NotifyIcon does not join the form's components).
+        NotifyIcon1.Dispose()
         Me.Dispose()
         Environment.Exit(0)
         End

@@ -176,6 +176,13 @@ Partial Public Class frm_LogFileAnonymizer
         txtNextcloudFolder.Text = ReadKey("Upload", "NextcloudFolder")
         rdbNextcloudNFS.Checked = (ReadKey("Upload", "NextcloudNFS") = "True")
         rdbNextcloudNative.Checked = Not rdbNextcloudNFS.Checked
+        txtEmailAbsender.Text = ReadKey("Upload", "EmailAbsender")
+        txtEmailWeitereEmpfaenger.Text = ReadKey("Upload", "EmailWeitereEmpfaenger")
+        txtEmailSMTP.Text = ReadKey("Upload", "EmailSMTP")
+        txtEmailSMTPport.Text = ReadKey("Upload", "EmailSMTPport")
+        chkEmailSMTPEnableSSL.Checked = (ReadKey("Upload", "EmailSMTPEnableSSL") = "True")
+        txtEmailKontoname.Text = ReadKey("Upload", "EmailKontoname")
+        txtEmailPasswort.Text = myCrypto.base64DecodeCheck(ReadKey("Upload", "EmailPasswort"))
     End Sub
 
     Private Sub btnSaveUploadSettings_Click(sender As Object, e As EventArgs) Handles btnSaveUploadSettings.Click
@@ -202,6 +209,13 @@ Partial Public Class frm_LogFileAnonymizer
         cls.PutKeyInSYSDirect("Upload", "DropboxFolder", txtDropboxFolder.Text, IniFileName)
         cls.PutKeyInSYSDirect("Upload", "NextcloudFolder", txtNextcloudFolder.Text, IniFileName)
         cls.PutKeyInSYSDirect("Upload", "NextcloudNFS", rdbNextcloudNFS.Checked.ToString, IniFileName)
+        cls.PutKeyInSYSDirect("Upload", "EmailAbsender", txtEmailAbsender.Text, IniFileName)
+        cls.PutKeyInSYSDirect("Upload", "EmailWeitereEmpfaenger", txtEmailWeitereEmpfaenger.Text, IniFileName)
+        cls.PutKeyInSYSDirect("Upload", "EmailSMTP", txtEmailSMTP.Text, IniFileName)
+        cls.PutKeyInSYSDirect("Upload", "EmailSMTPport", txtEmailSMTPport.Text, IniFileName)
+        cls.PutKeyInSYSDirect("Upload", "EmailSMTPEnableSSL", chkEmailSMTPEnableSSL.Checked.ToString, IniFileName)
+        cls.PutKeyInSYSDirect("Upload", "EmailKontoname", txtEmailKontoname.Text, IniFileName)
+        cls.PutKeyInSYSDirect("Upload", "EmailPasswort", myCrypto.base64Encode(txtEmailPasswort.Text), IniFileName)
     End Sub
 
     ''' <summary>The designer stacks the method groups over each other: the chosen method's group is shown below the top row.</summary>
@@ -292,9 +306,10 @@ Partial Public Class frm_LogFileAnonymizer
         TimerRunBusy = False
     End Sub
 
+    ''' <summary>Brings the hidden window back: it leaves the minimized state before it is shown (under Mono Show keeps it iconic).</summary>
     Private Sub itemShowmelleLio_Click(sender As Object, e As EventArgs) Handles itemShowmelleLio.Click
-        Me.Show()
         Me.WindowState = FormWindowState.Normal
+        Me.Show()
         Me.ShowInTaskbar = True
         Me.Activate()
     End Sub
@@ -302,6 +317,91 @@ Partial Public Class frm_LogFileAnonymizer
     Private Sub itemExit_Click(sender As Object, e As EventArgs) Handles itemExit.Click
         btnExit_Click(sender, e)
     End Sub
+
+    ''' <summary>Hides the window to the tray as minimizing does (frm_LogFileAnonymizer_Resize).</summary>
+    Private Sub btnHideApp_Click(sender As Object, e As EventArgs) Handles btnHideApp.Click
+        Me.ShowInTaskbar = False
+        Me.Hide()
+    End Sub
+
+    Private Sub btnLogFilesSetChecks_Click(sender As Object, e As EventArgs) Handles btnLogFilesSetChecks.Click
+        SetClearCheckedListBox(clbLogFiles, True)
+    End Sub
+
+    Private Sub btnLogFilesClearChecks_Click(sender As Object, e As EventArgs) Handles btnLogFilesClearChecks.Click
+        SetClearCheckedListBox(clbLogFiles, False)
+    End Sub
+
+    ''' <summary>Deletes the cache file of the selected rule; the button stays enabled only while one exists.</summary>
+    Private Sub btnClearCacheData_Click(sender As Object, e As EventArgs) Handles btnClearCacheData.Click
+        CheckCacheFile(2, cmbRuleName.Text)
+        PreCheckCacheFile(1, cmbRuleName.Text, btnClearCacheData)
+    End Sub
+
+    ''' <summary>The folder buttons: the chosen folder into the text box beside them; Cancel keeps the text.</summary>
+    Private Sub btnFolder_Click(sender As Object, e As EventArgs) Handles btnZIPfolder.Click, btnOneDriveFolder.Click, btnDropboxFolder.Click, btnNextcloudFolder.Click
+        Dim Box As TextBox = {txtZIPfolder, txtOneDriveFolder, txtDropboxFolder, txtNextcloudFolder}(Array.IndexOf({btnZIPfolder, btnOneDriveFolder, btnDropboxFolder, btnNextcloudFolder}, sender))
+        Dim FolderName As String = New cls_SelfmadeClass().GetPathName()
+        If FolderName <> "" Then Box.Text = FolderName
+    End Sub
+
+    ''' <summary>The eye buttons show the password of the box beside them clearly, and hide it again.</summary>
+    Private Sub btnPasswordShow_Click(sender As Object, e As EventArgs) Handles btnEncryptPasswordShow.Click, btnLogFileEncryptPasswordShow.Click, btnWebDAVpasswordShow.Click, btnFTPpasswordShow.Click, btnSFTPpasswordShow.Click, btnNextcloudPasswordShow.Click, btnEmailPasswordShow.Click
+        Dim Box As TextBox = {txtHashPassword, txtLogFileEncryptionPassword, txtWebDAVpassword, txtFTPpassword, txtSFTPpassword, txtNextcloudPassword, txtEmailPasswort}(Array.IndexOf({btnEncryptPasswordShow, btnLogFileEncryptPasswordShow, btnWebDAVpasswordShow, btnFTPpasswordShow, btnSFTPpasswordShow, btnNextcloudPasswordShow, btnEmailPasswordShow}, sender))
+        Box.PasswordChar = If(Box.PasswordChar = "*"c, ChrW(0), "*"c)
+        CType(sender, Button).BackgroundImage = If(Box.PasswordChar = "*"c, My.Resources.Eye_Invisible, My.Resources.Eye_Visible)
+    End Sub
+
+    ''' <summary>Uploads the anonymized files of the checked log files (no zip) by the method of the Upload tab.</summary>
+    Private Sub btnUploadAnonFiles_Click(sender As Object, e As EventArgs) Handles btnUploadAnonFiles.Click
+        WriteStatus(UploadAnonymizedFiles(True, String.Empty), False)
+    End Sub
+
+    ''' <summary>The anonymized file of the selected log file in the preview's text box.</summary>
+    Private Sub btnLogFilePreview_Click(sender As Object, e As EventArgs) Handles btnLogFilePreview.Click
+        If clbLogFiles.SelectedIndex < 0 OrElse Not File.Exists(AnonymizedFileName(clbLogFiles.SelectedItem)) Then Exit Sub
+        frm_LiveTextPreview.txtTextPreview.Visible = True
+        frm_LiveTextPreview.webTextPreview.Visible = False
+        frm_LiveTextPreview.txtTextPreview.Text = File.ReadAllText(AnonymizedFileName(clbLogFiles.SelectedItem))
+        frm_LiveTextPreview.Show()
+    End Sub
+
+    ''' <summary>A file chosen for the attachments of the e-mail group.</summary>
+    Private Sub btnEmailAnlage_Click(sender As Object, e As EventArgs) Handles btnEmailAnlage.Click
+        Dim FileName As String = New cls_SelfmadeClass().GetTextFileName(txtAnonymizedLogFileFolder.Text)
+        If FileName <> "" Then lstEmailAnlage.Items.Add(FileName)
+    End Sub
+
+    Private Sub btnEmailAnlageRemove_Click(sender As Object, e As EventArgs) Handles btnEmailAnlageRemove.Click
+        If lstEmailAnlage.SelectedIndex >= 0 Then lstEmailAnlage.Items.RemoveAt(lstEmailAnlage.SelectedIndex)
+    End Sub
+
+    ''' <summary>
+    ''' Sends the e-mail group's message with its attachments through cls_Email; the result in the status bar. cls_Email
+    ''' shows its own error box when sending fails; an address, port or attachment it cannot take is shown here alike.
+    ''' </summary>
+    Private Sub btnEmailSenden_Click(sender As Object, e As EventArgs) Handles btnEmailSenden.Click
+        Dim li As cls_CultureInfoDisplayItem = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
+        Dim Sent As Boolean = False
+
+        Try
+            eMail = New cls_Email
+            eMail.Absender(txtEmailAbsender.Text, String.Empty)
+            eMail.Empfaenger(txtEmailEmpfaenger.Text, String.Empty)
+            If txtEmailWeitereEmpfaenger.Text.Length > 0 Then eMail.WeitereEmpfaenger(txtEmailWeitereEmpfaenger.Text)
+            eMail.Nachricht(txtEmailBetreff.Text, txtEmailNachricht.Text)
+            Sent = eMail.Senden_MitAuthenzierung(txtEmailKontoname.Text, txtEmailPasswort.Text, txtEmailSMTP.Text, txtEmailSMTPport.Text, chkEmailSMTPEnableSSL.Checked, lstEmailAnlage)
+        Catch ex As Exception
+            StoreDebugInfoFile("Sub: btnEmailSenden_Click - Message   : ", ex.Message)
+            MessageBox.Show(ex.Message, ex.Source)
+        End Try
+        WriteStatus(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, If(Sent, "Message48", "Message49"), li.CultureInfo), False)
+    End Sub
+
+    ''' <summary>Where a run writes the anonymized file of a listed log file: at the same place below the anonymized folder.</summary>
+    Private Function AnonymizedFileName(LogFile As String) As String
+        Return txtAnonymizedLogFileFolder.Text & Mid(DetermineLogFileNameAnonymized(LogFile), txtLogFileFolder.Text.Length + 1)
+    End Function
 
     ''' <summary>Deletes the zip files of earlier runs in ZipFileFolder.</summary>
     Private Sub DeleteZippedAnonymizedFiles()
@@ -341,10 +441,7 @@ Partial Public Class frm_LogFileAnonymizer
             UploadFiles.Add(ZipFileFolder & Path.DirectorySeparatorChar & zipFileName)
         Else
             For i As Integer = 0 To clbLogFiles.Items.Count - 1
-                If clbLogFiles.GetItemChecked(i) Or Not onlyChecked Then
-                    ' The run writes the anonymized file at the same place below the anonymized folder.
-                    UploadFiles.Add(txtAnonymizedLogFileFolder.Text & Mid(DetermineLogFileNameAnonymized(clbLogFiles.Items(i)), txtLogFileFolder.Text.Length + 1))
-                End If
+                If clbLogFiles.GetItemChecked(i) Or Not onlyChecked Then UploadFiles.Add(AnonymizedFileName(clbLogFiles.Items(i)))
             Next
         End If
 
