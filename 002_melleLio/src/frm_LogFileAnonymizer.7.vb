@@ -306,10 +306,14 @@ Partial Public Class frm_LogFileAnonymizer
         TimerRunBusy = False
     End Sub
 
-    ''' <summary>Brings the hidden window back: it leaves the minimized state before it is shown (under Mono Show keeps it iconic).</summary>
+    ''' <summary>
+    ''' Brings the window back. A window manager without the EWMH states (twm) minimizes the window unseen by Mono,
+    ''' which keeps it visible and normal, so Show alone would not map it again: it is hidden first.
+    ''' </summary>
     Private Sub itemShowmelleLio_Click(sender As Object, e As EventArgs) Handles itemShowmelleLio.Click
-        Me.WindowState = FormWindowState.Normal
+        Me.Hide()
         Me.Show()
+        Me.WindowState = FormWindowState.Normal
         Me.ShowInTaskbar = True
         Me.Activate()
     End Sub

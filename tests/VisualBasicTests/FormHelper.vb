@@ -29,20 +29,24 @@ Public Module FormHelper
     Public Function StartAndClick(exe As String, controlText As String, Optional shareX As Double = 0, Optional shareY As Double = 0) As Process
         Dim program = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
         For attempt = 1 To 30
-            Dim search = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ""^" & controlText & "$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim ids = search.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            Dim ids = Xdotool("search --onlyvisible --name ""^" & controlText & "$""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
             If ids.Length > 0 Then
                 Dim window = ids.Max(Function(id) CLng(id)), at = " 10 10"
                 If shareX > 0 Then
-                    Dim geometry = Process.Start(New ProcessStartInfo("xdotool", "getwindowgeometry --shell " & window) With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+                    Dim geometry = Xdotool("getwindowgeometry --shell " & window)
                     Dim size = Function(key As String) CInt(Text.RegularExpressions.Regex.Match(geometry, key & "=(\d+)").Groups(1).Value)
                     at = " " & CInt(size("WIDTH") * shareX) & " " & CInt(size("HEIGHT") * shareY)
                 End If
-                Process.Start("xdotool", "mousemove --window " & window & at & " click 1").WaitForExit(10000)
+                Xdotool("mousemove --window " & window & at & " click 1")
             End If
             If program.WaitForExit(2000) Then Exit For
         Next
         Return program
+    End Function
+
+    ''' <summary>Runs xdotool on this display (the X server's own mouse and windows) to its end; returns what it prints.</summary>
+    Public Function Xdotool(args As String) As String
+        Return Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
     End Function
 
     Private Declare Function mono_runtime_set_main_args Lib "__Internal" (argc As Integer, argv As String()) As Integer
@@ -67,6 +71,38 @@ Public Module FormHelper
     Public Function ClickAnswering(button As Button, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
         Return Answering(Sub() Click(button), answer)
     End Function
+
+    ''' <summary>Clicks the button while a timer answers the file dialog it opens with the file.</summary>
+    Public Sub ClickChoosing(button As Button, file As String)
+        AnsweringDialogs(Sub() Click(button), Sub(dialog)
+                                                  dialog.ActiveControl.Text = file
+                                                  CType(dialog.AcceptButton, Button).PerformClick()
+                                              End Sub)
+    End Sub
+
+    ''' <summary>Clicks the button while a timer answers the folder dialog it opens with the folder, or with Cancel (Nothing).</summary>
+    Public Sub ClickChoosingFolder(button As Button, folder As String)
+        AnsweringDialogs(Sub() Click(button), Sub(dialog)
+                                                  If folder IsNot Nothing Then CType(dialog.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dialog), FolderBrowserDialog).SelectedPath = folder
+                                                  dialog.DialogResult = If(folder Is Nothing, DialogResult.Cancel, DialogResult.OK)
+                                              End Sub)
+    End Sub
+
+    ''' <summary>Runs the job while a timer hands each file or folder dialog it opens to answer.</summary>
+    Private Sub AnsweringDialogs(job As Action, answer As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.GetType().Name = "DialogForm").ToList()
+                                       answer(f)
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            job()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
 
     Public Function Answering(job As Action, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
         Dim shown As New List(Of String)

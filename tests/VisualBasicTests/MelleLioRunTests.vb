@@ -116,6 +116,13 @@ Public Class MelleLioRunTests
         File.WriteAllText(cache, "10.0.0.2 ~|~ IP ~|~ 0" & vbLf)
         Settings("UseSeparateLogMaskingLogic=False")
         Assert.Equal("[IP-0] [IP-1]" & vbLf, Anonymize())
+        ' Clear related cache data deletes the rule's cache file.
+        MelleLioTests.RunMelleLio(Sub(form)
+                                      MelleLioTests.ShowTab(form, "tbpRules")
+                                      Click(Ctl(Of Button)(form, "btnClearCacheData"))
+                                      Assert.False(Ctl(Of Button)(form, "btnClearCacheData").Enabled)
+                                  End Sub)
+        Assert.False(File.Exists(cache))
     End Sub
 
     <Theory>

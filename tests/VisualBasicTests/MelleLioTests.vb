@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.IO.Compression
 Imports System.Reflection
 Imports btINIhelper
@@ -71,6 +72,17 @@ Public Class MelleLioTests
         Ctl(Of TabControl)(form, "TabControl1").SelectedTab = Ctl(Of TabPage)(form, page)
     End Sub
 
+    ''' <summary>Brings a control in front as a user reaches it: its tab pages chosen, and on the Upload tab its method (and Nextcloud kind).</summary>
+    Friend Shared Sub Reveal(form As Form, target As Control)
+        Dim c = target.Parent
+        Do Until c Is form
+            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
+            If c.Parent.Name = "tbpUploadLogFiles" Then Ctl(Of ComboBox)(form, "cmbUploadMethod").Text = c.Name.Substring(3)
+            If c.Parent.Name = "grpNextcloud" Then Ctl(Of RadioButton)(form, If(c.Name = "grpNextcloudNSF", "rdbNextcloudNFS", "rdbNextcloudNative")).Checked = True
+            c = c.Parent
+        Loop
+    End Sub
+
     Friend Shared Function Items(form As Form, name As String) As String()
         Dim list As Object = Ctl(Of ListControl)(form, name)
         Return CType(list.Items, Collections.IEnumerable).Cast(Of Object).Select(Function(i) i.ToString()).ToArray()
@@ -119,13 +131,15 @@ Public Class MelleLioTests
     End Sub
 
     <Fact>
-    Public Sub SetAndClearCheckAllRuleLinesAndPhrases()
+    Public Sub SetAndClearCheckAllRuleLinesPhrasesAndLogFiles()
         RunMelleLio(Sub(form)
-                        For Each names In {({"tbpRules", "clbRuleLines", "btnRuleSetChecks", "btnRuleClearChecks"}), ({"tbpExclusions", "clbExclusionPhrases", "btnExclSetChecks", "btnExclClearChecks"})}
+                        Click(Ctl(Of Button)(form, "btnReloadLogFileFolder"))
+                        For Each names In {({"tbpRules", "clbRuleLines", "btnRuleSetChecks", "btnRuleClearChecks"}), ({"tbpExclusions", "clbExclusionPhrases", "btnExclSetChecks", "btnExclClearChecks"}),
+                                           ({"tbpAnonymizer", "clbLogFiles", "btnLogFilesSetChecks", "btnLogFilesClearChecks"})}
                             ShowTab(form, names(0))
                             Dim clb = Ctl(Of CheckedListBox)(form, names(1))
                             Click(Ctl(Of Button)(form, names(2)))
-                            Assert.Equal(3, clb.CheckedItems.Count)
+                            Assert.Equal(If(names(0) = "tbpAnonymizer", 2, 3), clb.CheckedItems.Count)
                             Click(Ctl(Of Button)(form, names(3)))
                             Assert.Equal(0, clb.CheckedItems.Count)
                         Next
@@ -137,16 +151,7 @@ Public Class MelleLioTests
         Dim listed = Function(form As Form) Items(form, "clbLogFiles").Select(Function(f) f.Substring(Logs.Length + 1)).OrderBy(Function(f) f, StringComparer.Ordinal)
         ' Load Data, with the shipped settings (top folder, *.log;*.txt): the user picks the log folder in the dialog.
         RunMelleLio(Sub(form)
-                        Dim answer As New Timer With {.Interval = 200}
-                        AddHandler answer.Tick, Sub()
-                                                    For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "DialogForm").ToList()
-                                                        CType(dialog.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialog), FolderBrowserDialog).SelectedPath = Logs
-                                                        dialog.DialogResult = DialogResult.OK
-                                                    Next
-                                                End Sub
-                        answer.Start()
-                        Click(Ctl(Of Button)(form, "btnLoadData"))
-                        answer.Dispose()
+                        ClickChoosingFolder(Ctl(Of Button)(form, "btnLoadData"), Logs)
                         Assert.Equal({"a.log", "big.log"}, listed(form))
                     End Sub)
         ' A dropped folder and Reload, with sub-folders, an ignored type, archives unpacked and files split.
@@ -188,12 +193,14 @@ Public Class MelleLioTests
                         Ctl(Of TextBox)(form, "txtSFTPservername").Text = "127.0.0.1/upload"
                         Ctl(Of TextBox)(form, "txtSFTPpassword").Text = "pw"
                         Ctl(Of CheckBox)(form, "chkUploadDeleteZipFile").Checked = True
+                        Ctl(Of TextBox)(form, "txtEmailSMTP").Text = "127.0.0.1"
+                        Ctl(Of TextBox)(form, "txtEmailPasswort").Text = "mailpw"
                         Click(Ctl(Of Button)(form, "btnSaveUploadSettings"))
                     End Sub)
-        Assert.Equal({"True", "SHA512", "Z2VoZWlt", "SFTP", "cHc="}, {Key("ScanSubFolder"), Key("HashMethod"), Key("LogFileEncryptPassword"), Key("UploadMethod", "Upload"), Key("SFTPpassword", "Upload")})
+        Assert.Equal({"True", "SHA512", "Z2VoZWlt", "SFTP", "cHc=", "127.0.0.1", "bWFpbHB3"}, {Key("ScanSubFolder"), Key("HashMethod"), Key("LogFileEncryptPassword"), Key("UploadMethod", "Upload"), Key("SFTPpassword", "Upload"), Key("EmailSMTP", "Upload"), Key("EmailPasswort", "Upload")})
         RunMelleLio(Sub(form)
                         Assert.True(Ctl(Of CheckBox)(form, "chkReadSubFolder").Checked)
-                        Assert.Equal({"SHA512", "geheim", "SFTP", "SSH.NET", "127.0.0.1/upload", "pw"}, {"cmbHashMethod", "txtLogFileEncryptionPassword", "cmbUploadMethod", "cmbSFTPmethod", "txtSFTPservername", "txtSFTPpassword"}.Select(Function(n) Ctl(Of Control)(form, n).Text))
+                        Assert.Equal({"SHA512", "geheim", "SFTP", "SSH.NET", "127.0.0.1/upload", "pw", "127.0.0.1", "mailpw"}, {"cmbHashMethod", "txtLogFileEncryptionPassword", "cmbUploadMethod", "cmbSFTPmethod", "txtSFTPservername", "txtSFTPpassword", "txtEmailSMTP", "txtEmailPasswort"}.Select(Function(n) Ctl(Of Control)(form, n).Text))
                         Assert.True(Ctl(Of CheckBox)(form, "chkUploadDeleteZipFile").Checked)
                     End Sub)
     End Sub
@@ -229,6 +236,94 @@ Public Class MelleLioTests
                         Assert.True(timer.Enabled AndAlso Ctl(Of PictureBox)(form, "picSpin").Visible)
                         Click(Ctl(Of Button)(form, "btnStartStopTimer"))
                         Assert.False(timer.Enabled OrElse Ctl(Of PictureBox)(form, "picSpin").Visible)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheHideButtonHidesTheWindowToTheTrayAndItsOpenBringsItBack()
+        RunMelleLio(Sub(form)
+                        Click(Ctl(Of Button)(form, "btnHideApp"))
+                        Assert.False(form.Visible OrElse form.ShowInTaskbar)
+                        Member(Of MenuItem)(form, "itemShowmelleLio").PerformClick()
+                        Application.DoEvents()
+                        Assert.True(form.Visible AndAlso form.ShowInTaskbar)
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheTrayMenuOpensTheMinimizedWindowAndItsExitEndsTheProgram()
+        ' A desktop's window manager (twm, placing windows itself) and system tray (trayer) on this display.
+        Dim config = Path.GetTempFileName()
+        File.WriteAllLines(config, {"RandomPlacement", "NoGrabServer", "NoTitle"})
+        Dim desktop = {Process.Start(New ProcessStartInfo("twm", "-f " & config) With {.UseShellExecute = False}),
+                       Process.Start(New ProcessStartInfo("trayer", "--edge bottom --align left --widthtype request --height 32") With {.UseShellExecute = False})}
+        ' The program's window: a visible one of its name that this test host has not shown itself (once twm has taken them).
+        Threading.Thread.Sleep(2000)
+        Dim windows = Function() Xdotool("search --onlyvisible --name ""^melleLio - """).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Dim others = windows()
+        Dim shown = Function() windows().Except(others).Any()
+        Dim program = Process.Start(New ProcessStartInfo("mono", """" & GetType(frm_LogFileAnonymizer).Assembly.Location & """") With {.UseShellExecute = False})
+        ' A right click on the tray icon opens its menu (Exit, Open melleLio); the item is clicked at its share of the menu's height.
+        Dim choose = Sub(share As Double)
+                         For attempt = 1 To 30
+                             Dim menu = Xdotool("search --onlyvisible --name ""^Menu PopUp$""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                             If menu.Length > 0 Then
+                                 Xdotool("mousemove --window " & menu(0) & " 20 " & CInt(44 * share) & " click 1")
+                                 Exit For
+                             End If
+                             Xdotool("search --name ""^panel$"" mousemove --window %1 12 16 click 3")
+                             Threading.Thread.Sleep(1000)
+                         Next
+                     End Sub
+        Try
+            For attempt = 1 To 30
+                If shown() Then Exit For
+                Threading.Thread.Sleep(1000)
+            Next
+            Xdotool("windowminimize " & windows().Except(others).First())
+            Threading.Thread.Sleep(2000)
+            Assert.False(shown())
+            choose(3 / 4)
+            Threading.Thread.Sleep(2000)
+            Assert.True(shown())
+            choose(1 / 4)
+            Assert.True(program.WaitForExit(30000))
+            Assert.Equal(0, program.ExitCode)
+        Finally
+            If Not program.HasExited Then program.Kill()
+            For Each p In desktop : p.Kill() : Next
+            File.Delete(config)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FolderButtonsTakeTheChosenFolderAndCancelKeepsTheText()
+        RunMelleLio(Sub(form)
+                        For Each name In {"ZIPfolder", "OneDriveFolder", "DropboxFolder", "NextcloudFolder"}
+                            Dim button = Ctl(Of Button)(form, "btn" & name), box = Ctl(Of TextBox)(form, "txt" & name)
+                            Reveal(form, button)
+                            ClickChoosingFolder(button, Logs)
+                            Assert.Equal(Logs, box.Text)
+                            ClickChoosingFolder(button, Nothing)
+                            Assert.Equal(Logs, box.Text)
+                        Next
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EyeButtonsShowThePasswordBesideThemAndHideItAgain()
+        ' The log file password and its button are usable while log file encryption is on.
+        IniFile.WriteIniValue("General", "UseLogFileEncryption", "True", Ini)
+        RunMelleLio(Sub(form)
+                        For Each pair In {({"EncryptPasswordShow", "HashPassword"}), ({"LogFileEncryptPasswordShow", "LogFileEncryptionPassword"}), ({"WebDAVpasswordShow", "WebDAVpassword"}),
+                                          ({"FTPpasswordShow", "FTPpassword"}), ({"SFTPpasswordShow", "SFTPpassword"}), ({"NextcloudPasswordShow", "NextcloudPassword"}), ({"EmailPasswordShow", "EmailPasswort"})}
+                            Dim button = Ctl(Of Button)(form, "btn" & pair(0)), box = Ctl(Of TextBox)(form, "txt" & pair(1))
+                            Reveal(form, button)
+                            Click(button)
+                            Assert.Equal(ChrW(0), box.PasswordChar)
+                            Click(button)
+                            Assert.Equal("*"c, box.PasswordChar)
+                        Next
                     End Sub)
     End Sub
 

@@ -49,25 +49,6 @@ Public Class RegexLibraryBuilderTests
         Return New ComponentResourceManager(GetType(frm_RegexLibraryBuilder)).GetString(key)
     End Function
 
-    ''' <summary>Clicks the button while a timer answers the file dialog it opens with the file.</summary>
-    Private Shared Sub ClickChoosing(button As Button, file As String)
-        Dim timer As New Timer With {.Interval = 200}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If f.GetType().Name = "DialogForm" Then
-                                           f.ActiveControl.Text = file
-                                           CType(f.AcceptButton, Button).PerformClick()
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            Click(button)
-        Finally
-            timer.Dispose()
-        End Try
-    End Sub
-
     <Fact>
     Public Sub StartReadsTheIniAndTheLanguage()
         Dim form = MainForm()
