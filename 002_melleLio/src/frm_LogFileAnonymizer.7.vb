@@ -363,10 +363,12 @@ Partial Public Class frm_LogFileAnonymizer
 
     ''' <summary>The anonymized file of the selected log file in the preview's text box.</summary>
     Private Sub btnLogFilePreview_Click(sender As Object, e As EventArgs) Handles btnLogFilePreview.Click
-        If clbLogFiles.SelectedIndex < 0 OrElse Not File.Exists(AnonymizedFileName(clbLogFiles.SelectedItem)) Then Exit Sub
+        If clbLogFiles.SelectedIndex < 0 Then Exit Sub
+        Dim AnonymizedFile As String = AnonymizedFileName(clbLogFiles.SelectedItem)
+        If Not File.Exists(AnonymizedFile) Then Exit Sub
         frm_LiveTextPreview.txtTextPreview.Visible = True
         frm_LiveTextPreview.webTextPreview.Visible = False
-        frm_LiveTextPreview.txtTextPreview.Text = File.ReadAllText(AnonymizedFileName(clbLogFiles.SelectedItem))
+        frm_LiveTextPreview.txtTextPreview.Text = File.ReadAllText(AnonymizedFile)
         frm_LiveTextPreview.Show()
     End Sub
 

@@ -74,7 +74,7 @@ Public Module FormHelper
 
     ''' <summary>Clicks the button while a timer answers the file dialog it opens with the file.</summary>
     Public Sub ClickChoosing(button As Button, file As String)
-        AnsweringDialogs(Sub() Click(button), Sub(dialog)
+        AnsweringForms("DialogForm", Sub() Click(button), Sub(dialog)
                                                   dialog.ActiveControl.Text = file
                                                   CType(dialog.AcceptButton, Button).PerformClick()
                                               End Sub)
@@ -82,17 +82,17 @@ Public Module FormHelper
 
     ''' <summary>Clicks the button while a timer answers the folder dialog it opens with the folder, or with Cancel (Nothing).</summary>
     Public Sub ClickChoosingFolder(button As Button, folder As String)
-        AnsweringDialogs(Sub() Click(button), Sub(dialog)
+        AnsweringForms("DialogForm", Sub() Click(button), Sub(dialog)
                                                   If folder IsNot Nothing Then CType(dialog.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dialog), FolderBrowserDialog).SelectedPath = folder
                                                   dialog.DialogResult = If(folder Is Nothing, DialogResult.Cancel, DialogResult.OK)
                                               End Sub)
     End Sub
 
-    ''' <summary>Runs the job while a timer hands each file or folder dialog it opens to answer.</summary>
-    Private Sub AnsweringDialogs(job As Action, answer As Action(Of Form))
+    ''' <summary>Runs the job while a timer hands each open form of the given kind (a dialog it opens) to answer.</summary>
+    Private Sub AnsweringForms(kind As String, job As Action, answer As Action(Of Form))
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.GetType().Name = "DialogForm").ToList()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.GetType().Name = kind).ToList()
                                        answer(f)
                                    Next
                                End Sub
@@ -106,21 +106,10 @@ Public Module FormHelper
 
     Public Function Answering(job As Action, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
         Dim shown As New List(Of String)
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If f.GetType().Name = "MessageBoxForm" Then
-                                           shown.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                           f.DialogResult = answer
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            job()
-        Finally
-            timer.Dispose()
-        End Try
+        AnsweringForms("MessageBoxForm", job, Sub(f)
+                                                  shown.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                                  f.DialogResult = answer
+                                              End Sub)
         Return shown
     End Function
 End Module
