@@ -670,14 +670,16 @@ Public Class frm_RegexLibraryBuilder
         Dim info As ListViewHitTestInfo = targetListView.HitTest(cursorLocation)
         Dim itms As ListView.SelectedListViewItemCollection = DirectCast(e.Data.GetData(GetType(ListView.SelectedListViewItemCollection)), ListView.SelectedListViewItemCollection)
 
-        ' A drop on empty space appends the rows. A drop on a row inserts them before that row.
+        ' A drop on empty space appends the rows. A drop on a row inserts them before that row. Each row is built anew
+        ' from the dragged row's texts, rule and selection: Mono's clone keeps its sub-items at the list's top, undrawn.
+        Dim newRow = Function(itm As ListViewItem) New ListViewItem(itm.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray()) With {.Tag = itm.Tag, .Selected = itm.Selected}
         If info.Item Is Nothing Then
             For Each itm As ListViewItem In itms
-                targetListView.Items.Add(itm.Clone())
+                targetListView.Items.Add(newRow(itm))
             Next
         Else
             For Each itm As ListViewItem In itms
-                targetListView.Items.Insert(info.Item.Index, itm.Clone())
+                targetListView.Items.Insert(info.Item.Index, newRow(itm))
             Next
         End If
     End Sub

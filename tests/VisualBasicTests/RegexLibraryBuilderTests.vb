@@ -185,15 +185,22 @@ Public Class RegexLibraryBuilderTests
                           ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), Path.Combine(home, "rules", "CATEGORYLIST.dll"))
                           Dim loaded = Rows(form), list = Ctl(Of ListView)(form, "lvRegexs")
                           Dim at = Function(i As Integer) list.PointToScreen(New Point(20, list.Items(i).Bounds.Top + list.Items(i).Bounds.Height \ 2))
-                          ' A user's drag of the last row onto the second one, by the X server's mouse.
-                          Dim drag = Process.Start(New ProcessStartInfo("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {0} {2} sleep 0.3 mousemove {3} {4} sleep 0.5 mouseup 1",
-                                                                                                at(8).X, at(8).Y, at(8).Y - 10, at(1).X, at(1).Y)) With {.UseShellExecute = False})
+                          ' The drag starts once the X server shows the form's as the one window (the file dialog's gone).
+                          Dim waited = Stopwatch.StartNew()
+                          Do Until Xdotool("search --onlyvisible --maxdepth 1 --name .").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).All(Function(w) Xdotool("getwindowname " & w).Trim() = form.Text) OrElse waited.ElapsedMilliseconds > 10000
+                              Application.DoEvents()
+                          Loop
+                          ' A user's drag of the last row onto the second one, the pointer gliding there in small steps.
+                          Dim glide = String.Concat(Enumerable.Range(1, 20).Select(Function(k) String.Format(" mousemove {0} {1} sleep 0.02", at(8).X, at(8).Y + (at(1).Y - at(8).Y) * k \ 20)))
+                          Dim drag = Process.Start(New ProcessStartInfo("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3", at(8).X, at(8).Y) & glide & " sleep 0.3 mouseup 1") With {.UseShellExecute = False})
                           While Not drag.HasExited
                               Application.DoEvents()
                           End While
                           Application.DoEvents()
                           Dim moved = loaded.Take(1).Append(loaded(8)).Concat(loaded.Skip(1).Take(7)).ToList()
                           Assert.Equal(moved, Rows(form))
+                          ' The moved row's cells are drawn in its line.
+                          Assert.All(list.Items(1).SubItems.Cast(Of ListViewItem.ListViewSubItem)(), Sub(cell) Assert.Equal(list.Items(1).Bounds.Top, cell.Bounds.Top))
                           Ctl(Of TextBox)(form, "txtAssemblyFileName").Text = library
                           Click(Ctl(Of Button)(form, "btnSaveDLL"))
                           ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), library)
