@@ -26,19 +26,20 @@ Public Class cls_Check4Update
 
         'Variablen belegen
         ProductFile = "melleLioSetup.exe"
-        versionLink = "https://downloads.example/data/melleLio/version.html"
-        Downuri = "https://downloads.example/data/melleLio/" + ProductFile
+        versionLink = DownloadURL + "version.html"
+        Downuri = DownloadURL + ProductFile
 
-
-        Dim Anfrage As HttpWebRequest = HttpWebRequest.Create(versionLink.ToString())
-        Dim Antwort As HttpWebResponse = Anfrage.GetResponse()
-        Dim Lesen As System.IO.Stream = Antwort.GetResponseStream()
 
         Dim statusbuffer(100000) As Byte
         Dim AnzahlZuLesender As Integer = statusbuffer.Length
         Dim AnzahlLiegendeBytes As Integer = 0
 
         Try
+            ' An unreachable download server ends here in the Catch, as the other failures do.
+            Dim Anfrage As HttpWebRequest = HttpWebRequest.Create(versionLink.ToString())
+            Dim Antwort As HttpWebResponse = Anfrage.GetResponse()
+            Dim Lesen As System.IO.Stream = Antwort.GetResponseStream()
+
             While AnzahlZuLesender > 0
                 Dim Lesenberechnen As Integer = Lesen.Read(statusbuffer, AnzahlLiegendeBytes, AnzahlZuLesender)
                 If Lesenberechnen = 0 Then Exit While

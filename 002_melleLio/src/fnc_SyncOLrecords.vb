@@ -65,6 +65,8 @@ Module fnc_SyncOLrecords
     Public ReadLogFileLineByLine As Boolean
     Public LivePreviewLogFiles As Boolean
     Public UseVisualFormResizer As Boolean
+    ' The maker's download folder (URL ending in "/") of the version page version.html and melleLioSetup.exe
+    Public DownloadURL As String = String.Empty
 
     ' Run state: live preview wanted for this run, unsaved changes, a restart needed (file watcher)
     Public LivePreviewLogFilesToggle As Boolean

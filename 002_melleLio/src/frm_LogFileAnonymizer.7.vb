@@ -66,6 +66,7 @@ Partial Public Class frm_LogFileAnonymizer
             ' Tray icon: its menu brings the hidden window back or exits.
             NotifyIcon1.Icon = My.Resources.anonymous_64_stop
             NotifyIcon1.ContextMenu = contextMenu1
+            mnuSetAutoUpdateCheck.Checked = (ReadKey("General", "AutoUpdateCheck") = "True")
 
             ' Licence and title
             CheckVersion(Me)
@@ -89,10 +90,11 @@ Partial Public Class frm_LogFileAnonymizer
         End Try
     End Sub
 
-    ''' <summary>What needs the shown window: the log files listed, the sync timer started.</summary>
+    ''' <summary>What needs the shown window: the log files listed, the sync timer started, then the automatic update check.</summary>
     Private Sub frm_LogFileAnonymizer_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If chkLoadLogFilesAtStartup.Checked Then btnReloadLogFileFolder_Click(sender, e)
         If chkUseTimer.Checked Then btnStartStopTimer_Click(sender, e)
+        Call New cls_Check4Update().AutoUpdateCheck(mnuSetAutoUpdateCheck.Checked)
     End Sub
 
     ''' <summary>Value of a key of melleLio.ini ("" when missing).</summary>
@@ -149,6 +151,7 @@ Partial Public Class frm_LogFileAnonymizer
         LivePreviewLogFiles = ReadKey("General", "LivePreviewLogFiles")
         ShowBalloonInfo = ReadKey("General", "ShowBalloonInfo")
         UseVisualFormResizer = ReadKey("General", "UseVisualFormResizer")
+        DownloadURL = ReadKey("General", "DownloadURL")
     End Sub
 
     ''' <summary>The Upload tab from section [Upload]; passwords are kept Base64 as the other passwords.</summary>
@@ -320,6 +323,29 @@ Partial Public Class frm_LogFileAnonymizer
 
     Private Sub itemExit_Click(sender As Object, e As EventArgs) Handles itemExit.Click
         btnExit_Click(sender, e)
+    End Sub
+
+    Private Sub mnuCheck4Updates_Click(sender As Object, e As EventArgs) Handles mnuCheck4Updates.Click
+        Call New cls_Check4Update().Check4Update(True)
+    End Sub
+
+    ''' <summary>Switches the automatic update check at the start on or off; kept in [General] AutoUpdateCheck.</summary>
+    Private Sub mnuSetAutoUpdateCheck_Click(sender As Object, e As EventArgs) Handles mnuSetAutoUpdateCheck.Click
+        mnuSetAutoUpdateCheck.Checked = Not mnuSetAutoUpdateCheck.Checked
+        Call New cls_SelfmadeClass().PutKeyInSYSDirect("General", "AutoUpdateCheck", mnuSetAutoUpdateCheck.Checked.ToString, IniFileName)
+    End Sub
+
+    ''' <summary>Zips HOME's program files into the temp folder (a left-over staging folder of a failed try removed first).</summary>
+    Private Sub mnuCreateNoInstallPackage_Click(sender As Object, e As EventArgs) Handles mnuCreateNoInstallPackage.Click
+        Dim li As cls_CultureInfoDisplayItem = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
+        Dim NoInstallFolder As String = "melleLio_NoInstall"
+        If Directory.Exists(Path.GetTempPath() & NoInstallFolder) Then Directory.Delete(Path.GetTempPath() & NoInstallFolder, True)
+        Dim ZipFile As String = CreateNoInstallerPackage(Path.GetTempPath(), NoInstallFolder)
+        If ZipFile = "" Then
+            WriteStatus(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message51", li.CultureInfo), False)
+        Else
+            WriteStatus(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message50", li.CultureInfo) & Path.GetTempPath() & ZipFile, False)
+        End If
     End Sub
 
     ''' <summary>Hides the window to the tray as minimizing does (frm_LogFileAnonymizer_Resize).</summary>

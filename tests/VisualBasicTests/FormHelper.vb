@@ -82,7 +82,12 @@ Public Module FormHelper
 
     ''' <summary>Clicks the button while a timer answers the folder dialog it opens with the folder, or with Cancel (Nothing).</summary>
     Public Sub ClickChoosingFolder(button As Button, folder As String)
-        AnsweringForms("DialogForm", Sub() Click(button), Sub(dialog)
+        ChoosingFolder(Sub() Click(button), folder)
+    End Sub
+
+    ''' <summary>Runs the job while a timer answers each folder dialog it opens with the folder, or with Cancel (Nothing).</summary>
+    Public Sub ChoosingFolder(job As Action, folder As String)
+        AnsweringForms("DialogForm", job, Sub(dialog)
                                                   If folder IsNot Nothing Then CType(dialog.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dialog), FolderBrowserDialog).SelectedPath = folder
                                                   dialog.DialogResult = If(folder Is Nothing, DialogResult.Cancel, DialogResult.OK)
                                               End Sub)

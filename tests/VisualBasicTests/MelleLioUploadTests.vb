@@ -24,7 +24,7 @@ Public Class MelleLioUploadTests
         Return GetType(frm_LogFileAnonymizer).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, args)
     End Function
 
-    Private Shared Sub RequireServer(port As String)
+    Friend Shared Sub RequireServer(port As String)
         Try
             Using New TcpClient("127.0.0.1", CInt(port)) : End Using
         Catch ex As SocketException
@@ -32,12 +32,12 @@ Public Class MelleLioUploadTests
         End Try
     End Sub
 
-    Private Shared Function Message(form As frm_LogFileAnonymizer, key As String) As String
+    Friend Shared Function Message(form As frm_LogFileAnonymizer, key As String) As String
         Dim li = CType(Ctl(Of ComboBox)(form, "cmbLanguage").SelectedItem, cls_CultureInfoDisplayItem)
         Return cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(form, key, li.CultureInfo)
     End Function
 
-    Private Shared Function Status(form As frm_LogFileAnonymizer) As String
+    Friend Shared Function Status(form As frm_LogFileAnonymizer) As String
         Return MelleLioTests.Member(Of ToolStripStatusLabel)(form, "ToolStripStatusLabel1").Text
     End Function
 
