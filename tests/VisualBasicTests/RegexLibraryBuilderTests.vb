@@ -190,14 +190,14 @@ Public Class RegexLibraryBuilderTests
                           Do Until Xdotool("search --onlyvisible --maxdepth 1 --name .").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).All(Function(w) Xdotool("getwindowname " & w).Trim() = form.Text) OrElse waited.ElapsedMilliseconds > 10000
                               Application.DoEvents()
                           Loop
-                          ' A user's drag of the last row onto the second one, the pointer gliding there in small steps.
-                          Dim glide = String.Concat(Enumerable.Range(1, 20).Select(Function(k) String.Format(" mousemove {0} {1} sleep 0.02", at(8).X, at(8).Y + (at(1).Y - at(8).Y) * k \ 20)))
-                          Dim drag = Process.Start(New ProcessStartInfo("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3", at(8).X, at(8).Y) & glide & " sleep 0.3 mouseup 1") With {.UseShellExecute = False})
+                          ' A user's drag of the 7th row (one the list shows with any font) onto the 2nd, the pointer gliding there in small steps.
+                          Dim glide = String.Concat(Enumerable.Range(1, 20).Select(Function(k) String.Format(" mousemove {0} {1} sleep 0.02", at(6).X, at(6).Y + (at(1).Y - at(6).Y) * k \ 20)))
+                          Dim drag = Process.Start(New ProcessStartInfo("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3", at(6).X, at(6).Y) & glide & " sleep 0.3 mouseup 1") With {.UseShellExecute = False})
                           While Not drag.HasExited
                               Application.DoEvents()
                           End While
                           Application.DoEvents()
-                          Dim moved = loaded.Take(1).Append(loaded(8)).Concat(loaded.Skip(1).Take(7)).ToList()
+                          Dim moved = loaded.Take(1).Append(loaded(6)).Concat(loaded.Skip(1).Take(5)).Concat(loaded.Skip(7)).ToList()
                           Assert.Equal(moved, Rows(form))
                           ' The moved row's cells are drawn in its line.
                           Assert.All(list.Items(1).SubItems.Cast(Of ListViewItem.ListViewSubItem)(), Sub(cell) Assert.Equal(list.Items(1).Bounds.Top, cell.Bounds.Top))
