@@ -62,8 +62,8 @@ Public Class cls_Check4Update
             Dim Updatecheck As String = VersionFile.ReadToEnd()
             VersionFile.Close()
 
-            Dim VersionVorhanden As Integer = Updatecheck.Replace(".", "").Substring(0, 4)
-            If VersionVorhanden > CInt(Application.ProductVersion.Replace(".", "")) Then
+            Dim VersionVorhanden As New Version(Updatecheck.Trim())
+            If VersionVorhanden > New Version(Application.ProductVersion) Then
                 MessageBox.Show("A new update is available for download." + Environment.NewLine + "Application version:" + Application.ProductVersion + Environment.NewLine + "Version from download portal: " + Updatecheck, "Download update", OK)
 
                 Dim dlg As FolderBrowserDialog = New FolderBrowserDialog()

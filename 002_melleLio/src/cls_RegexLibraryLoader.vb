@@ -4,7 +4,7 @@ Imports System.Reflection
 Public Class cls_RegexLibraryLoader
 
     Public Function LoadRegexLibrary(ByVal assemblyLocation As String, ByRef _regexs As cls_RegexCompilationInfoCollection, _
-    ByVal _assemblyName As AssemblyName) As Boolean
+    ByRef _assemblyName As AssemblyName) As Boolean
 
 
         Dim assembly As Assembly = Assembly.LoadFrom(assemblyLocation)

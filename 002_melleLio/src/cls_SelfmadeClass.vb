@@ -20,7 +20,7 @@ Public Class cls_SelfmadeClass
             .DefaultExt = FileExtension
             .RestoreDirectory = True
             .FileName = "btOLSynchronizeFolders.INI"
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then .FileName = String.Empty
         End With
 
         ' Extension is always 3 digits starting from "."

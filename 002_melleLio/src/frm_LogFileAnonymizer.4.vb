@@ -107,7 +107,7 @@ Partial Public Class frm_LogFileAnonymizer
             ' The timer overlay is shown while timSync is enabled, the sync overlay otherwise.
             If TaskbarManager.IsPlatformSupported And timSync.Enabled Then
                 TaskbarManager.Instance.SetOverlayIcon(Me.Handle, iconTimer, "Start/Stop Timer.")
-            Else
+            ElseIf TaskbarManager.IsPlatformSupported Then
                 TaskbarManager.Instance.SetOverlayIcon(Me.Handle, iconSync, "Run log file anonymization.")
             End If
 
@@ -451,7 +451,8 @@ Partial Public Class frm_LogFileAnonymizer
 
         Catch ex As Exception
             ' Errors are only logged; any output or backup files written before the failure are
-            ' left as they are.
+            ' left as they are, and the log file being read is closed.
+            If LogFileReadStreamReader IsNot Nothing Then LogFileReadStreamReader.Close()
             StoreDebugInfoFile("Sub: StartLogFileAnonymization_LineByLine - Message   : ", ex.Message)
             StoreDebugInfoFile("Sub: StartLogFileAnonymization_LineByLine - Source    : ", ex.Source)
             StoreDebugInfoFile("Sub: StartLogFileAnonymization_LineByLine - StackTrace: ", ex.StackTrace)

@@ -98,7 +98,7 @@ Partial Public Class frm_LogFileAnonymizer
             ' manual run.
             If TaskbarManager.IsPlatformSupported And timSync.Enabled = True Then
                 Call TaskbarManager.Instance.SetOverlayIcon(Me.Handle, iconSpin, "Start/Stop Timer.")
-            Else
+            ElseIf TaskbarManager.IsPlatformSupported Then
                 Call TaskbarManager.Instance.SetOverlayIcon(Me.Handle, iconSync, "Run log file anonymization.")
             End If
 

@@ -77,7 +77,7 @@ Module mdl_FTP
             Dim fileLength As Long = New System.IO.FileInfo(fileName).Length
 
             pb.Minimum = 0
-            pb.Maximum = CInt(fileLength)
+            pb.Maximum = 100
             pb.Value = 0
 
             msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message53", li.CultureInfo)

@@ -34,6 +34,8 @@ Module mdl_Logging
             End If
 
         Catch ex As Exception
+            ' A debug file that cannot be written turns the file output off, so the lines below do not come back here.
+            fnc_SyncOLrecords.DebugOutputOn = False
             DebugMsg = ex.Message & vbCrLf
             DebugMsg += ex.StackTrace
             MsgBox2ScrnBox(DebugMsg, vbCritical)
@@ -110,7 +112,7 @@ Module mdl_Logging
             DebugMsg += ex.StackTrace
             MsgBox2ScrnBox(DebugMsg, vbCritical)
 
-            StoreDebugInfoEvent("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
+            StoreDebugInfoFile("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
         End Try
     End Sub
 
@@ -171,6 +173,7 @@ Module mdl_Logging
             Return True
 
         Catch ex As Exception
+            DebugTcpSocketOn = False
             StoreDebugInfoFile("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
             Return False
         End Try

@@ -60,12 +60,12 @@ Module mdl_Nextcloud
                 pb.Value = 0
 
                 ' AllDialogs shows the Windows progress, error and replace dialogs. With
-                ' DoNothing, a cancel in them throws nothing, so the lines below still run.
+                ' ThrowException, a cancel in them throws, so the lines below do not run.
                 My.Computer.FileSystem.CopyFile(
                         fileToUpload & System.IO.Path.DirectorySeparatorChar & targetFile,
                         NextcloudFolder & System.IO.Path.DirectorySeparatorChar & targetFile,
                         Microsoft.VisualBasic.FileIO.UIOption.AllDialogs,
-                        Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                        Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
 
                 pb.Value = 100
                 FA_DoEvents()

@@ -235,7 +235,7 @@ Module mdl_OLFolderSync
                                 btHash01.Calculate(btData)
                                 tmpHashVal = btHash01.Value.Hex
                             ElseIf HashMethod = "MD5" Then
-                                Dim btHash01 As New btEncryptionClassLibrary.Hash(Provider:=btEncryptionClassLibrary.Hash.Provider.SHA512)
+                                Dim btHash01 As New btEncryptionClassLibrary.Hash(Provider:=btEncryptionClassLibrary.Hash.Provider.MD5)
                                 btHash01.Calculate(btData)
                                 tmpHashVal = btHash01.Value.Hex
                             End If

@@ -31,13 +31,13 @@ Module mdl_OneDrive
                 pb.Maximum = 100
                 pb.Value = 0
 
-                ' With DoNothing, a cancel in the Windows copy dialogs throws nothing, so the bar
-                ' still goes to 100 and True is returned.
+                ' With ThrowException, a cancel in the Windows copy dialogs throws, so the Catch
+                ' returns False.
                 My.Computer.FileSystem.CopyFile(
                         fileToUpload & System.IO.Path.DirectorySeparatorChar & targetFile,
                         oneDriveFolder & System.IO.Path.DirectorySeparatorChar & targetFile,
                         Microsoft.VisualBasic.FileIO.UIOption.AllDialogs,
-                        Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                        Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
 
                 pb.Value = 100
                 FA_DoEvents()

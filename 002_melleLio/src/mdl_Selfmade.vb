@@ -188,7 +188,7 @@ Module mdl_Selfmade
                 End If
             End If
         Next
-        Return UBound(ArrayVal) + 1
+        Return LastUsedKey + 1
     End Function
 
     ' *************************************************************************************************
@@ -225,7 +225,7 @@ Module mdl_Selfmade
                 ArrayKey(CInt(LastUsedKey)) = i
             End If
         Next
-        Return UBound(ArrayVal) + 1
+        Return LastUsedKey + 1
     End Function
 
     ' *************************************************************************************************
@@ -422,6 +422,7 @@ Module mdl_Selfmade
             With rkey
                 .OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
                 .SetValue(ApplicationName, ApplicationPath)
+                .Close()
             End With
         Catch ex As Exception
         End Try
@@ -460,6 +461,7 @@ Module mdl_Selfmade
                 .OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
                 ' With False, removing a name that is not present is not an error.
                 .DeleteValue(ApplicationName, False)
+                .Close()
             End With
         Catch ex As Exception
         End Try

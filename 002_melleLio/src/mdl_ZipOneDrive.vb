@@ -36,11 +36,10 @@ Module mdl_Dropbox
                 pb.Maximum = 100
                 pb.Value = 0
                 ' AllDialogs lets the shell show its own progress and overwrite prompts. With
-                ' DoNothing, a cancel there raises no exception, so the bar is still set to 100
-                ' and True is returned.
+                ' ThrowException, a cancel there raises an exception, so the Catch returns False.
                 My.Computer.FileSystem.CopyFile(fileToUpload & System.IO.Path.DirectorySeparatorChar & targetFile, dropboxFolder & System.IO.Path.DirectorySeparatorChar & targetFile, _
                                       Global.Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, _
-                                      Global.Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                                      Global.Microsoft.VisualBasic.FileIO.UICancelOption.ThrowException)
                 pb.Value = 100
                 FA_DoEvents()
 

@@ -31,6 +31,7 @@ Namespace btEncryptionClassLibrary
             SHA256
             SHA384
             SHA512
+            MD5
         End Enum
 
         Private ReadOnly mProvider As Provider

@@ -41,6 +41,10 @@ Public Class MelleLioOptionsMenuTests
                                       Assert.StartsWith("Download update: A new update is available", Assert.Single(Answered(AddressOf check.PerformClick)))
                                       Assert.Equal("setup", File.ReadAllText(Path.Combine(Chosen, "melleLioSetup.exe")))
                                       File.Delete(Path.Combine(Chosen, "melleLioSetup.exe"))
+                                      ' Versions compare part by part.
+                                      VersionPage("10.0" & vbLf)
+                                      Assert.StartsWith("Download update: A new update is available", Assert.Single(Answered(AddressOf check.PerformClick)))
+                                      File.Delete(Path.Combine(Chosen, "melleLioSetup.exe"))
                                       VersionPage("1.0.0.0")
                                       Assert.StartsWith("Download update: There are currently no updates available.", Assert.Single(Answered(AddressOf check.PerformClick)))
                                       Assert.False(File.Exists(Path.Combine(Chosen, "melleLioSetup.exe")))

@@ -125,6 +125,19 @@ Public Class MelleLioRunTests
         Assert.False(File.Exists(cache))
     End Sub
 
+    <Fact>
+    Public Sub ADebugFileThatCannotBeWrittenIsReportedOnceAndTheRunGoesOn()
+        ' Debug output is on while melleLio.log is in the temp folder; this one stands on a full disk.
+        Dim debugFile = Path.Combine(Path.GetTempPath(), "melleLio.log"), anonymized = ""
+        Process.Start("ln", "-s /dev/full " & debugFile).WaitForExit()
+        Try
+            Assert.Single(Answering(Sub() anonymized = Anonymize()))
+            Assert.Equal(Plain, anonymized)
+        Finally
+            File.Delete(debugFile)
+        End Try
+    End Sub
+
     <Theory>
     <InlineData(False)>
     <InlineData(True)>

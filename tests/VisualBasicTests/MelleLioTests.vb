@@ -131,6 +131,15 @@ Public Class MelleLioTests
     End Sub
 
     <Fact>
+    Public Sub WithRuleFilesCheckedARuleFileIsListedWhenItsHashFits()
+        IniFile.WriteIniValue("General", "EncryptRuleFiles", "True", Ini)
+        IniFile.WriteIniValue("General", "HashMethod", "MD5", Ini)
+        Dim md5 = Security.Cryptography.MD5.Create().ComputeHash(Text.Encoding.UTF8.GetBytes(File.ReadAllText(Path.Combine(Home, "rules", "AnyApp.ini"))))
+        IniFile.WriteIniValue("Rules", "Rule1", "AnyApp.iniǂ" & BitConverter.ToString(md5).Replace("-", ""), Ini)
+        RunMelleLio(Sub(form) Assert.Equal(3, Items(form, "clbRuleLines").Length))
+    End Sub
+
+    <Fact>
     Public Sub SetAndClearCheckAllRuleLinesPhrasesAndLogFiles()
         RunMelleLio(Sub(form)
                         Click(Ctl(Of Button)(form, "btnReloadLogFileFolder"))
