@@ -32,7 +32,7 @@ Friend Class Systeem
     Private Declare Function apiDriveType Lib "kernel32" Alias "GetDriveTypeA" (ByVal nDrive As String) As Integer
     'Results from GetDriveType (kernel32.dll)
 
-    Private Declare Function apiDiskFreeSpace Lib "kernel32" Alias "GetDiskFreeSpaceA" (ByVal lpRootPathName As String, ByRef lpSectorsPerCluster As Integer, ByRef lpBytesPerSector As Integer, ByRef lpNumberOfFreeClusters As Integer, ByRef lpTtoalNumberOfClusters As Integer) As Integer
+    Private Declare Function apiDiskFreeSpace Lib "kernel32" Alias "GetDiskFreeSpaceA" (ByVal lpRootPathName As String, ByRef lpSectorsPerCluster As Integer, ByRef lpBytesPerSector As Integer, ByRef lpNumberOfFreeClusters As UInt32, ByRef lpTtoalNumberOfClusters As UInt32) As Integer
     'Results from GetDiskFreeSpace (kernel32.dll)
 
     Private Declare Function apiFastFreeSpace Lib "STKIT432.DLL" Alias "DISKSPACEFREE" () As Integer
@@ -119,8 +119,8 @@ Friend Class Systeem
         'Fill the parameters intFreeSpace and intTotalSpace with the free and total space on the specified
         'drive (strRoot)
 
-        Dim intTotalClusters As Integer
-        Dim intFreeClusters As Integer
+        Dim intTotalClusters As UInt32
+        Dim intFreeClusters As UInt32
         Dim lngSectorsPerCluster As Integer
         Dim lngBytesPerSector As Integer
         Dim lngAPIResult As Integer
@@ -180,7 +180,7 @@ Friend Class Systeem
         strDriveNames = strBufferSpace 'Fill the string
 
         'Check every drive's type
-        For intDriveCount = 1 To (lngBuffer - 4) Step 4
+        For intDriveCount = 1 To (lngAPIResult - 3) Step 4
             intCounter = intCounter + 1
 
             'Get drive letter
@@ -300,8 +300,8 @@ handler:
     ''' the memory load in the range 0 to 100.
     ''' </summary>
     Sub FreeMemory(ByRef btePercentUsed As Byte, ByRef lngTotalRam As Integer, ByRef lngFreeRam As Integer)
-        'Fills the parameters btePercentUsed, lngTotalRam and lngFreeRam with the information got from
-        'GlobalMemoryStatus from kernel32.dll (see API stuff above)
+        'Fills the parameter btePercentUsed with the information got from GlobalMemoryStatus from kernel32.dll
+        '(see API stuff above), lngTotalRam and lngFreeRam from ComputerInfo, whose amounts also pass 4 GB
 
        Dim udtMemoryStatus As MEMORYSTATUS 'User defined type used with call to apiGlobalMemoryStatus
 
@@ -310,8 +310,8 @@ handler:
         apiMemStatus(udtMemoryStatus)
 
         btePercentUsed = udtMemoryStatus.dwMemoryLoad
-        lngTotalRam = udtMemoryStatus.dwTotalPhys / 1024
-        lngFreeRam = udtMemoryStatus.dwAvailPhys / 1024
+        lngTotalRam = New Microsoft.VisualBasic.Devices.ComputerInfo().TotalPhysicalMemory / 1024
+        lngFreeRam = New Microsoft.VisualBasic.Devices.ComputerInfo().AvailablePhysicalMemory / 1024
 
     End Sub
 
@@ -384,6 +384,7 @@ handler:
         ' StripTerminator then cuts at the null itself.
         strBuffer = Space(50)
         lngAPIResult = apiTempDir(50, strBuffer)
+        If lngAPIResult > 50 Then strBuffer = Space(lngAPIResult) : lngAPIResult = apiTempDir(lngAPIResult, strBuffer)
 
         If lngAPIResult > 0 Then 'If successfull DLL-call
             TempDir = strBuffer

@@ -100,7 +100,7 @@ Fehler:
         Next
 
         If strSerialNo.Length > 0 Then
-            strSerialNo = strSerialNo.Substring(2)
+            strSerialNo = strSerialNo.Substring(0, strSerialNo.Length - 1)
         End If
 
         Return strSerialNo
@@ -122,7 +122,7 @@ Fehler:
         Next
 
         If strProcessorId.Length > 0 Then
-            strProcessorId = strProcessorId.Substring(2)
+            strProcessorId = strProcessorId.Substring(0, strProcessorId.Length - 1)
         End If
 
         Return strProcessorId

@@ -197,8 +197,8 @@ Public Class frmSystemInfo
         SysInfoText.Text = SysInfoText.Text & "Number of processors  = " & Number & vbCrLf
         SysInfoText.Text = SysInfoText.Text & "Primary processor     = #" & Active & vbCrLf
         SysInfoText.Text = SysInfoText.Text & "Processor type        = " & Processor & vbCrLf
-        SysInfoText.Text = SysInfoText.Text & "Processor MHz         = " & pWMI.GetCPUData(4, ".") & vbCrLf
-        SysInfoText.Text = SysInfoText.Text & "Processor s/n         = " & pWMI.GetCPUData(3, ".") & vbCrLf
+        SysInfoText.Text = SysInfoText.Text & "Processor MHz         = " & pWMI.GetCPUData(3, ".") & vbCrLf
+        SysInfoText.Text = SysInfoText.Text & "Processor s/n         = " & pWMI.GetCPUData(4, ".") & vbCrLf
         SysInfoText.Text = SysInfoText.Text & "OEM Id                = " & OEMid & vbCrLf
         SysInfoText.Text = SysInfoText.Text & "MAC Address           = " & pWMI.MACAddress & vbCrLf
         SysInfoText.Text = SysInfoText.Text & "Total RAM             =*" & Total & " Kb" & vbCrLf

@@ -38,6 +38,11 @@ Public Class SysInfoTests
                               Assert.InRange(total, New DriveInfo("/").TotalSize \ 1048576 - 1, New DriveInfo("/").TotalSize \ 1048576 + 1)
                               Assert.Contains("Temp folder           = " & temp & "/" & vbCrLf, report)
                               Assert.DoesNotContain("Volume Serial Number (3)= 0" & vbCrLf, report)
+                              ' A temp path longer than the first 50-character buffer
+                              Dim longTemp = Path.Combine(temp, "a-rather-long-user-profile-folder-name")
+                              Environment.SetEnvironmentVariable("TEMP", longTemp)
+                              Click(Ctl(Of Button)(form, "btnSysInfo"))
+                              Assert.Contains("Temp folder           = " & longTemp & "/" & vbCrLf, Ctl(Of TextBox)(form, "SysInfoText").Text)
                           End Sub)
         Finally
             Environment.SetEnvironmentVariable("TEMP", before)
@@ -53,6 +58,9 @@ Public Class SysInfoTests
                           Assert.Contains("User name             = " & Environment.UserName & vbCrLf, report)
                           Assert.Contains("Computer name         = " & Environment.MachineName & vbCrLf, report)
                           Assert.Contains("Number of processors  = " & Environment.ProcessorCount & vbCrLf, report)
+                          ' All of the RAM, also beyond 2 GB
+                          Dim memTotal = Text.RegularExpressions.Regex.Match(File.ReadAllText("/proc/meminfo"), "MemTotal: +(\d+) kB").Groups(1).Value
+                          Assert.Contains("Total RAM             =*" & memTotal & " Kb" & vbCrLf, report)
                       End Sub)
     End Sub
 
