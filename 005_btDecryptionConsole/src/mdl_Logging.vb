@@ -24,7 +24,8 @@ Module mdl_Logging
         Catch ex As Exception
             DebugMsg = ex.Message & vbCrLf
             DebugMsg += ex.StackTrace
-            ' Both calls here write through this Sub again.
+            ' Both calls here write through this Sub again, so the file output is switched off first.
+            fnc_SyncOLrecords.DebugOutputOn = False
             MsgBox2ScrnBox(DebugMsg, MsgBoxStyle.Critical)
             StoreDebugInfoFile("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
         End Try
@@ -92,7 +93,7 @@ Module mdl_Logging
             DebugMsg = ex.Message & vbCrLf
             DebugMsg += ex.StackTrace
             MsgBox2ScrnBox(DebugMsg, MsgBoxStyle.Critical)
-            StoreDebugInfoEvent("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
+            StoreDebugInfoFile("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
         End Try
 
     End Sub
@@ -142,6 +143,7 @@ Module mdl_Logging
             Log.ActivateTcpSocket(computerName, portno)
             Return True
         Catch ex As Exception
+            DebugTcpSocketOn = False
             StoreDebugInfoFile("Source: " & ex.Source, "Message: " & ex.Message, "StackTrace: " & ex.StackTrace)
             Return False
         End Try

@@ -160,7 +160,7 @@ Module mdl_Selfmade
             End If
         Next
 
-        Return UBound(ArrayDist) + 1 'Because arraydist always starts at 0
+        Return LastIndx + 1 'Because LastIndx starts at -1
 
     End Function
 
@@ -196,7 +196,7 @@ Module mdl_Selfmade
 
         Next
 
-        Return UBound(ArrayDist) + 1 'Because arraydist always starts at 0
+        Return LastIndx + 1 'Because LastIndx starts at -1
 
     End Function
 
@@ -303,6 +303,7 @@ Module mdl_Selfmade
             With registry
                 .OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
                 .DeleteValue(ApplicationName, False)
+                .Close()
             End With
             registry = Nothing
 
