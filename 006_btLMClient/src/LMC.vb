@@ -571,9 +571,9 @@ Public Class LMC
                 End If
             End If
 
-            If WorkingDrive <> "" Then
+            If PathName <> "" Then
                 If InStr(PathName, System.IO.Path.DirectorySeparatorChar) > 0 Then
-                    WorkingDrive = VB.Left(PathName, InStr(PathName, System.IO.Path.DirectorySeparatorChar) - 1)
+                    WorkingDrive = VB.Left(PathName, InStr(PathName, System.IO.Path.DirectorySeparatorChar))
                     PathName = VB.Mid(PathName, InStr(PathName, System.IO.Path.DirectorySeparatorChar) + 1)
                 Else
                     WorkingDrive = PathName

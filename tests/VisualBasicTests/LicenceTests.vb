@@ -44,4 +44,21 @@ Public Class LicenceTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub CreateFolderMakesEachFolderOfAPathWithoutDrive()
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, before = Environment.CurrentDirectory
+        ' CreateFolder goes into each folder it makes (the current directory); a call that never returns fails here.
+        Dim create = Function(pathName As String) Threading.Tasks.Task.Run(Sub() Call New LMC().CreateFolder(pathName)).Wait(10000)
+        Try
+            Environment.CurrentDirectory = folder
+            Assert.True(create(Path.Combine("a", "b")))
+            Assert.True(Directory.Exists(Path.Combine(folder, "a", "b")))
+            Assert.True(create(Path.Combine(folder, "c", "d")))
+            Assert.True(Directory.Exists(Path.Combine(folder, "c", "d")))
+        Finally
+            Environment.CurrentDirectory = before
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
 End Class
