@@ -53,8 +53,7 @@ Public NotInheritable Class cls_RegexLibraryBuilder
         'Load assembly
         LoadRegexLibrary()
 
-        ' Listeners get Nothing as the collection when the library holds no Regex-derived
-        ' type.
+        ' Listeners get an empty collection when the library holds no Regex-derived type.
         RaiseEvent LibraryLoaded(_regexs, _assemblyName)
     End Sub
 
@@ -110,10 +109,16 @@ Public NotInheritable Class cls_RegexLibraryBuilder
         Dim loader As RegexLibraryLoader = TryCast(newAppDomain.CreateInstanceFromAndUnwrap(Assembly.GetExecutingAssembly.Location,
                                                                                             GetType(RegexLibraryLoader).FullName), RegexLibraryLoader)
         'Loader executed in new app domain so that the library assembly does not lock out other processes
-        loader.LoadRegexLibrary(_assemblyLocation)
+        Try
+            loader.LoadRegexLibrary(_assemblyLocation)
+        Catch ex As Exception
+            ' A file that is no assembly, or whose types fail to load, still unloads the domain.
+            AppDomain.Unload(newAppDomain)
+            Throw
+        End Try
 
         'Now that the assembly details have been loaded, store them
-        _regexs = loader.Regexs
+        _regexs = If(loader.Regexs, New cls_RegexCompilationInfoCollection)
         ' Both values must be read before the domain is unloaded below; they come back as
         ' serialized copies.
         _assemblyName = loader.AssemblyName

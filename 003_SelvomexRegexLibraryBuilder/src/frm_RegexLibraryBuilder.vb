@@ -199,7 +199,7 @@ Public Class frm_RegexLibraryBuilder
         NamespaceFilter = fnc_SyncOLrecords.SuchKeyValue(1)
 
         ' Checks run in order: pattern present, name present, name filter, namespace present,
-        ' namespace filter, duplicate, then pattern syntax. The first failure writes its status
+        ' namespace filter, pattern syntax, then duplicate. The first failure writes its status
         ' message and stops.
         If txtRegex.Text.Length < 1 Then
             fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message2", selLanguage.CultureInfo)
@@ -233,17 +233,17 @@ Public Class frm_RegexLibraryBuilder
             Return
         End If
 
-        ' On Yes, the duplicate check has already removed the existing entry before IsValidRegex
-        ' runs on the new pattern.
-        If RegexNameValid() Then
-            Dim err As String = String.Empty
+        ' The pattern is checked first, because on Yes the duplicate check removes the existing
+        ' entry.
+        Dim err As String = String.Empty
 
-            If Not IsValidRegex(txtRegex.Text, err) Then
-                fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message7", selLanguage.CultureInfo)
-                WriteStatus(fnc_SyncOLrecords.msg)
-                Return
-            End If
-        Else
+        If Not IsValidRegex(txtRegex.Text, err) Then
+            fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message7", selLanguage.CultureInfo)
+            WriteStatus(fnc_SyncOLrecords.msg)
+            Return
+        End If
+
+        If Not RegexNameValid() Then
             Return
         End If
 
@@ -390,7 +390,9 @@ Public Class frm_RegexLibraryBuilder
 
             ' Delete Rule file if it exists - Replace by moving the file that has been created in the startup folder
             ' -----------------------------------------------------------------------------------------------------
-            If File.Exists(txtAssemblyFileName.Text) Then
+            If String.Equals(Path.GetFullPath(txtAssemblyFileName.Text), Path.GetFullPath(Application.StartupPath + Path.DirectorySeparatorChar + Path.GetFileName(txtAssemblyFileName.Text)), StringComparison.OrdinalIgnoreCase) Then
+                ' A target in the startup folder is the file just created there: it stays.
+            ElseIf File.Exists(txtAssemblyFileName.Text) Then
                 ' File.Move fails when the destination exists, so the old rule file is deleted
                 ' first.
                 File.Delete(txtAssemblyFileName.Text)

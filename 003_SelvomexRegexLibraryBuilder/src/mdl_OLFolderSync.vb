@@ -100,6 +100,9 @@ Module mdl_OLFolderSync
                 For i As Integer = 0 To clb.Items.Count - 1
 
                     sX = clb.Items.Item(i)
+                    ExclStartWith = False
+                    ExclEndsWith = False
+                    ExclStartAndEndWith = False
 
                     ' A leading and a trailing star are stripped separately. "*abc*" leaves "abc"
                     ' and sets both flags, which are then folded into the single start-and-end
@@ -280,8 +283,9 @@ Module mdl_OLFolderSync
                 NewTextArray = fnc_SyncOLrecords.SuchKeyValue
 
                 ' Unlike FeedRuleBox, this loop does not stop at the first empty entry. It walks
-                ' all slots from 1 to 400.
+                ' all slots from 1 to 400 and skips the empty ones.
                 For i As Int16 = 1 To UBound(RegexArray)
+                    If RegexArray(i).Length = 0 Then Continue For
 
                     Dim errorMessage As String = String.Empty
 

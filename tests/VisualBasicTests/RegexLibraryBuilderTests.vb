@@ -81,10 +81,11 @@ Public Class RegexLibraryBuilderTests
     <Fact>
     Public Sub LoadIniImportsTheRuleLinesAndSkipsAnInvalidPattern()
         Dim form = MainForm(), rules = Path.Combine(home, "rules", "web.ini")
-        File.WriteAllLines(rules, {"[RuleLines]", "Regex1=\d+", "Replace1=NUMBER", "Regex2=(", "Replace2=BROKEN", "Regex3=\w+@\w+", "Replace3=MAIL"})
+        File.WriteAllLines(rules, {"[RuleLines]", "Regex1=\d+", "Replace1=NUMBER", "Regex2=(", "Replace2=BROKEN", "Regex3=\w+@\w+", "Replace3=MAIL", "Regex5=[A-Z]+", "Replace5=UPPER"})
         RunForm(form, Sub()
                           ClickChoosing(Ctl(Of Button)(form, "btnLoadINI"), rules)
-                          Assert.Equal({"NUMBER \d+ None", "MAIL \w+@\w+ None"}, Rows(form))
+                          ' The rule after the gap (no Regex4) is imported too.
+                          Assert.Equal({"NUMBER \d+ None", "MAIL \w+@\w+ None", "UPPER [A-Z]+ None"}, Rows(form))
                           Assert.Equal(Resource("Message7"), Status(form))
                           Assert.Equal(Path.Combine(home, "rules", "web.dll"), Ctl(Of TextBox)(form, "txtAssemblyFileName").Text)
                           Assert.Equal("1.0.0.0", Ctl(Of TextBox)(form, "txtAssemblyVersion").Text)
@@ -159,6 +160,21 @@ Public Class RegexLibraryBuilderTests
                           ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), library)
                           Assert.Equal("2.1.0.0", version.Text)
                           Assert.Equal(loaded.Skip(1), Rows(form))
+                          ' A library saved without rules loads as such and takes the rules added for the next save.
+                          Ctl(Of ListView)(form, "lvRegexs").Items.Clear()
+                          ClickAnswering(Ctl(Of Button)(form, "btnSaveDLL"), DialogResult.Yes)
+                          ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), library)
+                          Assert.Equal(Resource("Message16"), Status(form))
+                          Add(form, "\d+", "NUM")
+                          ClickAnswering(Ctl(Of Button)(form, "btnSaveDLL"), DialogResult.Yes)
+                          ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), library)
+                          Assert.Equal({"NUM \d+ None"}, Rows(form))
+                          ' A library saved into the startup folder (HOME/bin, where it is built) stays there.
+                          Dim inStartup = Path.Combine(home, "bin", "STARTLIB.dll")
+                          Ctl(Of TextBox)(form, "txtAssemblyFileName").Text = inStartup
+                          Click(Ctl(Of Button)(form, "btnSaveDLL"))
+                          ClickChoosing(Ctl(Of Button)(form, "btnLoadDLL"), inStartup)
+                          Assert.Equal({"NUM \d+ None"}, Rows(form))
                       End Sub)
     End Sub
 
