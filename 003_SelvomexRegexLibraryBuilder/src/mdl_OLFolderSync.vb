@@ -132,9 +132,9 @@ Module mdl_OLFolderSync
                             Exit For
                         End If
 
-                        ' Any wildcard form, leading, trailing or both, matches only when
-                        ' extrValue begins with the phrase after its stars are stripped.
-                        If (ExclStartAndEndWith = True Or ExclStartWith = True Or ExclEndsWith = True) And clb.GetItemChecked(i) = True And (InStr(extrValue, sX) = 1) Then
+                        ' With its stars stripped, "*abc*" matches a value containing the phrase,
+                        ' "*abc" one ending with it and "abc*" one beginning with it.
+                        If clb.GetItemChecked(i) = True And (ExclStartAndEndWith = True And InStr(extrValue, sX) > 0 Or ExclStartWith = True And extrValue.EndsWith(sX) Or ExclEndsWith = True And InStr(extrValue, sX) = 1) Then
                             ReturnValue = True
                             Exit For
                         End If
@@ -146,7 +146,7 @@ Module mdl_OLFolderSync
                             Exit For
                         End If
 
-                        If (ExclStartAndEndWith = True Or ExclStartWith = True Or ExclEndsWith = True) And (InStr(extrValue, sX) = 1) Then
+                        If ExclStartAndEndWith = True And InStr(extrValue, sX) > 0 Or ExclStartWith = True And extrValue.EndsWith(sX) Or ExclEndsWith = True And InStr(extrValue, sX) = 1 Then
                             ReturnValue = True
                             Exit For
                         End If
