@@ -48,5 +48,18 @@ namespace RegexLibraryTests
             foreach (var s in inputs)
                 Assert.Equal(Dump(plain, s), Dump(cls, s));
         }
+
+        // Ordinary log lines and paths give the expected group.
+        [Theory]
+        [InlineData(typeof(ClientAddressParsing.ClientAddressRegex), "postfix/smtpd[123]: 4F1A2B3C: client=mail.example.com[192.168.10.20]", 2, "[192.168.10.20]")]
+        [InlineData(typeof(ClientAddressParsing.ClientAddressRegex), "postfix/smtpd[123]: 4F1A2B3C: client=localhost[::1]", 2, "[::1]")]
+        [InlineData(typeof(ConnectFromParsing.ConnectFromRegex), "postfix/smtpd[123]: connect from mail.example.com[192.168.10.20]", 4, "[192.168.10.20]")]
+        [InlineData(typeof(MailBounces.BouncedHostRegex), "postfix/smtp[456]: 4F1A2B3C: to=<user@example.org>, relay=mx.example.org[203.0.113.5]:25, dsn=5.1.1, status=bounced (host mx.example.org[203.0.113.5] said: 550 5.1.1 User unknown (in reply to RCPT TO command))", 0, "status=bounced (host mx.example.org[203.0.113.5]")]
+        [InlineData(typeof(MailRejectLog.MailRejectRegex), "postfix/smtpd[123]: NOQUEUE: reject: RCPT from unknown[192.0.2.10]:51234: 554 5.7.1 <x@example.org>: Relay access denied; from=<a@example.com> to=<x@example.org> proto=ESMTP", 2, "[192.0.2.10]:51234: 554 5.7.1")]
+        public void OrdinaryLineGroup(Type type, string input, int group, string expected)
+        {
+            var cls = (Regex)Activator.CreateInstance(type);
+            Assert.Equal(expected, cls.Match(input).Groups[group].Value);
+        }
     }
 }

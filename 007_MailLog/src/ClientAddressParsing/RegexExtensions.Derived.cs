@@ -11,9 +11,8 @@ namespace ClientAddressParsing
     {
         public ClientAddressRegex()
         {
-            // The class [[a-fA-F0-9.:] allows an opening bracket as well, and {3,39} counts that
-            // bracket as one of the characters.
-            pattern = "(client=[^ ]+([[a-fA-F0-9.:]{3,39}]))";
+            // Group 2 is the bracketed address; {3,39} counts its characters without the brackets.
+            pattern = "(client=[^ ]+(\\[[a-fA-F0-9.:]{3,39}]))";
             roptions = RegexOptions.None;
             // Negative ticks mean no timeout unless the second constructor supplies one.
             internalMatchTimeout = TimeSpan.FromTicks(-10000);

@@ -12,7 +12,7 @@ namespace ClientAddressParsing
         /// <summary>
         /// Same encoded class as the connect runner's address class; keep the two in step.
         /// </summary>
-        private const string AddressClass = "\0\n\0./0;AG[\\ag";
+        private const string AddressClass = "\0\b\0./0;AGag";
 
         private enum Step
         {
@@ -135,6 +135,12 @@ namespace ClientAddressParsing
                         CheckTimeout();
                         stack[--stackPos] = pos;
                         track[--trackPos] = 1;
+                        CheckTimeout();
+                        if (pos >= textEnd || text[pos++] != '[')
+                        {
+                            step = Step.Backtrack;
+                            break;
+                        }
                         CheckTimeout();
                         // Three address characters are mandatory and at most 36 follow, giving 39
                         // in total.

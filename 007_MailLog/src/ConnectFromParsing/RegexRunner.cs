@@ -13,7 +13,7 @@ namespace ConnectFromParsing
         /// Character class for the bracketed address, kept in the runtime's encoded set form; it
         /// must agree with the [a-fA-F0-9.:] part of the pattern.
         /// </summary>
-        private const string AddressClass = "\0\n\0./0;AG[\\ag";
+        private const string AddressClass = "\0\b\0./0;AGag";
         /// <summary>
         /// First-character filter used by FindFirstChar; it must admit the first letter of both
         /// keywords.
@@ -168,6 +168,12 @@ namespace ConnectFromParsing
                         // Opens group 4 at the bracketed part.
                         stack[--stackPos] = pos;
                         track[--trackPos] = 1;
+                        CheckTimeout();
+                        if (pos >= textEnd || text[pos++] != '[')
+                        {
+                            step = Step.Backtrack;
+                            break;
+                        }
                         CheckTimeout();
                         // {3,39}: the first three characters are mandatory, and the loop below
                         // takes at most 36 more.
@@ -372,7 +378,7 @@ namespace ConnectFromParsing
         {
             // Group 1 is the whole match, groups 2 and 3 the keyword, and group 4 the bracketed
             // address.
-            pattern = "(((connect|established)) from [^ ]+([[a-fA-F0-9.:]{3,39}]))";
+            pattern = "(((connect|established)) from [^ ]+(\\[[a-fA-F0-9.:]{3,39}]))";
             roptions = RegexOptions.None;
             internalMatchTimeout = TimeSpan.FromTicks(-10000);
             factory = new ConnectFromRunnerFactory();

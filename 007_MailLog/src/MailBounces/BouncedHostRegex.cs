@@ -8,7 +8,7 @@ namespace MailBounces
         /// <summary>
         /// Group 1 spans the whole match; the host part stops at the first space.
         /// </summary>
-        private const string BouncedHostPattern = "(status=bounced \\\\(host [^ ]+\\\\))";
+        private const string BouncedHostPattern = "(status=bounced \\(host [^ ]+)";
 
         /// <summary>
         /// With no timeout given, a match is never cut short, even on long lines.
