@@ -56,6 +56,8 @@ namespace RegexLibraryTests
         [InlineData(typeof(ConnectFromParsing.ConnectFromRegex), "postfix/smtpd[123]: connect from mail.example.com[192.168.10.20]", 4, "[192.168.10.20]")]
         [InlineData(typeof(MailBounces.BouncedHostRegex), "postfix/smtp[456]: 4F1A2B3C: to=<user@example.org>, relay=mx.example.org[203.0.113.5]:25, dsn=5.1.1, status=bounced (host mx.example.org[203.0.113.5] said: 550 5.1.1 User unknown (in reply to RCPT TO command))", 0, "status=bounced (host mx.example.org[203.0.113.5]")]
         [InlineData(typeof(MailRejectLog.MailRejectRegex), "postfix/smtpd[123]: NOQUEUE: reject: RCPT from unknown[192.0.2.10]:51234: 554 5.7.1 <x@example.org>: Relay access denied; from=<a@example.com> to=<x@example.org> proto=ESMTP", 2, "[192.0.2.10]:51234: 554 5.7.1")]
+        [InlineData(typeof(PATH_NAME.PATH_NAME), @"C:\Users\me\", 0, @"C:\Users\me\")]
+        [InlineData(typeof(PATH_NAME.PATH_NAME), @"folder=D:\Logs\2023\", 0, @"D:\Logs\2023\")]
         public void OrdinaryLineGroup(Type type, string input, int group, string expected)
         {
             var cls = (Regex)Activator.CreateInstance(type);

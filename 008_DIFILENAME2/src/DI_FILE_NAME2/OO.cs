@@ -237,7 +237,6 @@ namespace PATH_NAME {
     internal class PATH_NAMERunner11 : RegexRunner {
 
         private const string WordClass = "\0\0\n\0\u0002\u0004\u0005\u0003\u0001\u0006\t\u0013\0";
-        private const string FirstCharClass = "\0\u0002\n !\0\u0002\u0004\u0005\u0003\u0001\u0006\t\u0013\0";
 
         private enum Step {
             Start,
@@ -345,20 +344,10 @@ namespace PATH_NAME {
                     track[--trackPos] = capnum;
                     track[--trackPos] = 3;
                     CheckTimeout();
-                    if (pos >= textEnd || text[pos++] != ' ') {
-                        step = Step.Backtrack;
-                        break;
-                    }
-                    CheckTimeout();
                     step = Step.WholeCapture;
                     break;
 
                 case Step.SecondAlternative:
-                    CheckTimeout();
-                    if (pos >= textEnd || text[pos++] != ' ') {
-                        step = Step.Backtrack;
-                        break;
-                    }
                     CheckTimeout();
                     stack[--stackPos] = pos;
                     track[--trackPos] = 1;
@@ -504,7 +493,7 @@ namespace PATH_NAME {
                 bool found = false;
                 while (true) {
                     remaining--;
-                    if (CharInClass(text[pos++], FirstCharClass)) {
+                    if (CharInClass(text[pos++], WordClass)) {
                         found = true;
                         break;
                     }

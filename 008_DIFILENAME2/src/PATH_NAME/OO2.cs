@@ -11,7 +11,7 @@ namespace PATH_NAME {
 
     public class PATH_NAME : Regex {
         public PATH_NAME() {
-            pattern = "(^[\\w]:\\\\)([\\w].+\\w\\\\) | ([\\w]:\\\\)([\\w].+\\w\\\\)";
+            pattern = "(^[\\w]:\\\\)([\\w].+\\w\\\\)|([\\w]:\\\\)([\\w].+\\w\\\\)";
             roptions = RegexOptions.None;
             internalMatchTimeout = TimeSpan.FromTicks(-10000L);
             factory = new PATH_NAMEFactory11();
