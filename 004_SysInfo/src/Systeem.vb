@@ -310,8 +310,9 @@ handler:
         apiMemStatus(udtMemoryStatus)
 
         btePercentUsed = udtMemoryStatus.dwMemoryLoad
-        lngTotalRam = New Microsoft.VisualBasic.Devices.ComputerInfo().TotalPhysicalMemory / 1024
-        lngFreeRam = New Microsoft.VisualBasic.Devices.ComputerInfo().AvailablePhysicalMemory / 1024
+        Dim ci As New Microsoft.VisualBasic.Devices.ComputerInfo
+        lngTotalRam = ci.TotalPhysicalMemory / 1024
+        lngFreeRam = ci.AvailablePhysicalMemory / 1024
 
     End Sub
 
