@@ -90,7 +90,7 @@ Module mdl_FTP
                         Dim asyncr = sFTPclient.BeginUploadFile(fs, url_remoteTargetPath & fileToUpload)
                         Dim ar = CType(asyncr, Renci.SshNet.Sftp.SftpUploadAsyncResult)
                         While Not ar.IsCompleted
-                            Dim progress As Integer = CInt(ar.UploadedBytes / CDbl(fileLength) * 100)
+                            Dim progress As Integer = If(fileLength = 0, 0, CInt(ar.UploadedBytes / CDbl(fileLength) * 100))
                             pb.Value = progress
                             If pb.Value Mod 500 = 0 Then
                                 FA_DoEvents()
