@@ -1,7 +1,6 @@
 Imports System.ComponentModel
 Imports System.Globalization
 Imports System.IO
-Imports btEncryptionLibrary
 Imports btLogging
 Imports btRegistyHandler
 Partial Public Class frm_LogFileAnonymizer

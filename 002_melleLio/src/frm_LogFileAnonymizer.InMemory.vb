@@ -1,6 +1,5 @@
 Imports System.Globalization
 Imports Microsoft.WindowsAPICodePack.Taskbar
-Imports btEncryptionClassLibrary.Simple3Des
 
 Partial Public Class frm_LogFileAnonymizer
     Inherits System.Windows.Forms.Form

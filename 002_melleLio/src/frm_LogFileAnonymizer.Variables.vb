@@ -3,13 +3,10 @@ Imports System.Collections
 Imports System.Drawing
 Imports System.IO
 Imports System.Net.Mail
-Imports btLogging.cls_LogHandling
-Imports btLogging.cls_LogHandlingMain
 Imports System.Threading
 Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports System.Windows.Forms.DataVisualization.Charting
-Imports btLanguage.cls_Language
 Imports Microsoft.WindowsAPICodePack.Taskbar
 ''' <summary>
 ''' Form for anonymizing log files. Handles user interaction for replacing sensitive information with generic placeholders.

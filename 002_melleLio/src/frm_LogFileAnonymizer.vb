@@ -2,8 +2,6 @@ Imports System.Security.Cryptography
 Imports Microsoft.WindowsAPICodePack
 Imports btAbout
 Imports btEncryptionClassLibrary
-Imports btINIhelper.IniFile
-Imports btLanguage
 Imports btLogging
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>

@@ -2,13 +2,9 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Web
 
-Imports btLMClient.Client
-Imports melleLio.mdl_Language
 Imports melleLio.mdl_Selfmade
-Imports melleLio.mdl_SpecialChars
 Imports melleLio.mdl_Logging
 Imports btEncryptionClassLibrary
-Imports btLanguage
 Imports btLogging.FileLogger
 Imports btLogging.EventLogger
 Imports melleLio.mdl_OneDrive

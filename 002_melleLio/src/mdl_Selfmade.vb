@@ -1,7 +1,6 @@
 Imports System.IO
 Imports Microsoft.Win32
 Imports Microsoft.WindowsAPICodePack.Dialogs
-Imports btLanguage.LanguageHandling
 
 Module mdl_Selfmade
 
