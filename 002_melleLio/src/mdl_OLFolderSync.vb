@@ -288,17 +288,13 @@ Module mdl_OLFolderSync
     Public Function ListLogFiles(LogFileFolder As String, clb As CheckedListBox, pgb As ToolStripProgressBar) As Boolean
         Dim cSelf As New cls_SelfmadeClass
         Dim i As Short
-        Dim OSfileSizeLimit As Int64
-        Dim filename As String
         Dim MyfileHelper As New FileHelper
-        Dim strShortLFile As String
         Dim myExtension As String
         Dim OSsearchExtension As String
         Dim RetVal As Boolean
         Dim tmpPath As String
         Dim tmpExtension As String
         Dim tmpLogFileName As String
-        Dim DestinationFolder As String
         Dim SearchPattern As String
         Dim i2 As Short = 0
         Dim myCollectedLogFiles() As String
@@ -774,7 +770,6 @@ Module mdl_OLFolderSync
         Dim filename As String = DetermineCacheFilename(RuleName)
         Dim TmpLine As String
         Dim SplittedStr(3) As String
-        Dim offs As Short
 
         filename = CacheFileFolder & System.IO.Path.DirectorySeparatorChar & filename
 

@@ -22,7 +22,6 @@ Module mdl_ZipFiles
 
         Dim res As String
         Dim zFolder As String
-        Dim inFolder As String
 
         ' Take the last part of the source folder path
         zFolder = Microsoft.VisualBasic.Mid(SourceFolder, InStrRev(SourceFolder, System.IO.Path.DirectorySeparatorChar) + 1)
@@ -99,7 +98,6 @@ Module mdl_ZipFiles
                 ' Only files directly in SourceFolder are read, and subfolders are ignored.
                 Dim zFiles() As String = Directory.GetFiles(SourceFolder)
                 Dim zFile As String
-                Dim inFolder As String
 
                 For Each filePath In zFiles
 
