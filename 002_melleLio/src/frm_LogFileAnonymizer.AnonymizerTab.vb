@@ -28,7 +28,7 @@ Partial Public Class frm_LogFileAnonymizer
                 ' whole tree, and /C keeps going past files that fail.
                 RunCommandCom("ICACLS """ & FP & """ /INHERITANCE:e /GRANT:r """ & Environment.UserName & ":(OI)(CI)F"" /T /C", "", True)
                 RunCommandCom("ICACLS """ & KP & """ /INHERITANCE:e /GRANT:r """ & Environment.UserName & ":(OI)(CI)F"" /T /C", "", True)
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message37", li.CultureInfo))
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message37", li.CultureInfo)
                 WriteStatus(msg, False)
             End If
         Catch ex As Exception
@@ -57,14 +57,14 @@ Partial Public Class frm_LogFileAnonymizer
     Sub PrintHelp()
         Dim li As cls_CultureInfoDisplayItem = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
 
-        msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message17", li.CultureInfo) & vbCrLf)
-        msg = CStr(msg & ".\melleLio.exe -LogFileFolder=<LOGFILEANALYZER_HOME>\logs -AnonymizedLogFileFolder=<LOGFILEANALYZER_HOME>\anonymized -RuleName=<RULE_NAME> -PhrasesName=<PHRASE_NAME>" & vbCrLf)
-        msg = CStr(msg & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message18", li.CultureInfo) & vbCrLf)
-        msg = CStr(msg & ".\melleLio.exe -LogFileFolder=C:\melleLio\logs -AnonymizedLogFileFolder=C:\melleLio\anonymized -RuleName=AnyApp.ini -PhrasesName=ExclusionPhrases.ini" & vbCrLf & vbCrLf)
-        msg = CStr(msg & "-LogFileFolder --- " & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message19", li.CultureInfo) & vbCrLf)
-        msg = CStr(msg & "-AnonymizedLogFileFolder --- " & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message20", li.CultureInfo) & vbCrLf)
-        msg = CStr(msg & "-RuleName --- " & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message21", li.CultureInfo) & vbCrLf)
-        msg = CStr(msg & "-PhrasesName --- " & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message22", li.CultureInfo) & vbCrLf)
+        msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message17", li.CultureInfo) & vbCrLf
+        msg = msg & ".\melleLio.exe -LogFileFolder=<LOGFILEANALYZER_HOME>\logs -AnonymizedLogFileFolder=<LOGFILEANALYZER_HOME>\anonymized -RuleName=<RULE_NAME> -PhrasesName=<PHRASE_NAME>" & vbCrLf
+        msg = msg & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message18", li.CultureInfo) & vbCrLf
+        msg = msg & ".\melleLio.exe -LogFileFolder=C:\melleLio\logs -AnonymizedLogFileFolder=C:\melleLio\anonymized -RuleName=AnyApp.ini -PhrasesName=ExclusionPhrases.ini" & vbCrLf & vbCrLf
+        msg = msg & "-LogFileFolder --- " & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message19", li.CultureInfo) & vbCrLf
+        msg = msg & "-AnonymizedLogFileFolder --- " & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message20", li.CultureInfo) & vbCrLf
+        msg = msg & "-RuleName --- " & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message21", li.CultureInfo) & vbCrLf
+        msg = msg & "-PhrasesName --- " & cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message22", li.CultureInfo) & vbCrLf
         MsgBox(msg)
     End Sub
 
@@ -89,7 +89,7 @@ Partial Public Class frm_LogFileAnonymizer
 
     Sub PlaceFilename(e As DragEventArgs, txt As TextBox)
         Dim files() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
-        txt.Text = CStr(files(0))
+        txt.Text = files(0)
     End Sub
 
     ''' <summary>
@@ -101,13 +101,13 @@ Partial Public Class frm_LogFileAnonymizer
         Dim rc As Boolean
         Dim files() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
         ' Only the first dropped item is used, and it is not checked to be a folder.
-        txt.Text = CStr(files(0))
+        txt.Text = files(0)
 
         WriteStatus("", False)
         If txt.Name = "txtLogFileFolder" Then
             rc = ListLogFiles(files(0), clbLogFiles, ToolStripProgressBar1)
             If rc = False Then
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message23", li.CultureInfo) & " " & LastUsedLogFileExtension)
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message23", li.CultureInfo) & " " & LastUsedLogFileExtension
                 WriteStatus(msg, False)
             End If
         End If
@@ -162,7 +162,7 @@ Partial Public Class frm_LogFileAnonymizer
                     PreCheckCacheFile(1, cmbRuleName.Text, btnClearCacheData)
                 Else
                     cmbRuleName.Text = ""
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message24", li.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message24", li.CultureInfo)
                     WriteStatus(msg, False)
                 End If
             Else
@@ -173,7 +173,7 @@ Partial Public Class frm_LogFileAnonymizer
                 FeedRuleBoxDLL(cmbRuleName.Text, clbRuleLines, btnClearCacheData)
                 If clbRuleLines.Items.Count = 0 Then
                     cmbRuleName.Text = ""
-                    msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message24", li.CultureInfo))
+                    msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message24", li.CultureInfo)
                     WriteStatus(msg, False)
                 End If
             End If
@@ -202,7 +202,7 @@ Partial Public Class frm_LogFileAnonymizer
             txtLogFileFolder.Text = fb.SelectedPath
             rc = ListLogFiles(txtLogFileFolder.Text, clbLogFiles, ToolStripProgressBar1)
             If rc = False Then
-                msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message23", li.CultureInfo) & " " & LastUsedLogFileExtension)
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message23", li.CultureInfo) & " " & LastUsedLogFileExtension
                 WriteStatus(msg, False)
             End If
         End If
@@ -240,7 +240,7 @@ Partial Public Class frm_LogFileAnonymizer
 
 
         ' This status is shown once the chosen run returns, whichever mode ran.
-        msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message2", li.CultureInfo))
+        msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message2", li.CultureInfo)
         WriteStatus(msg, False)
     End Sub
 

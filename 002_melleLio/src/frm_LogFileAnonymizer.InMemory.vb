@@ -151,7 +151,7 @@ Partial Public Class frm_LogFileAnonymizer
                     ' Exit For skips all remaining files, but zipping, upload and the cache save
                     ' below still run.
                     If LogFileStreamReaderContentData.Length > 19500000000 Then
-                        fnc_SyncOLrecords.msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message6", Culture.CultureInfo))
+                        fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message6", Culture.CultureInfo)
                         Call WriteStatus(msg, False)
                         Exit For
                     End If
@@ -163,7 +163,7 @@ Partial Public Class frm_LogFileAnonymizer
                     LogFileFilename = Mid(Me.clbLogFiles.Items.Item(i), InStrRev(Me.clbLogFiles.Items.Item(i), System.IO.Path.DirectorySeparatorChar) + 1)
                     LogFileSubFolder = Replace(Me.clbLogFiles.Items.Item(i), Me.txtLogFileFolder.Text, "")
                     LogFileSubFolder = Replace(LogFileSubFolder, LogFileFilename, "")
-                    fnc_SyncOLrecords.msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message3", Culture.CultureInfo)) 'DEBUG
+                    fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message3", Culture.CultureInfo) 'DEBUG
                     WriteStatus(fnc_SyncOLrecords.msg & " " & i + 1 & "/" & Me.clbLogFiles.Items.Count & " - " & LogFileFilename, False) 'DEBUG
                     Application.DoEvents()
                     RuleIndex = 1
@@ -206,7 +206,7 @@ Partial Public Class frm_LogFileAnonymizer
                         End If
 
                         If IsValidRegex(RegexString(z), ErrorMessage) = False Then
-                            fnc_SyncOLrecords.msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message36", Culture.CultureInfo))
+                            fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message36", Culture.CultureInfo)
                             WriteStatus(msg, False) 'DEBUG
                             Call StoreDebugInfoFile("Sub: btnStartLogFileAnonymization_Click - Message   : ", fnc_SyncOLrecords.msg, ErrorMessage)
                         Else
@@ -261,8 +261,8 @@ Partial Public Class frm_LogFileAnonymizer
                     ' When the check fails, the loop stops after the first anonymized file has
                     ' been written.
                     If fnc_SyncOLrecords.LicCheck = False Then
-                        fnc_SyncOLrecords.msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message38", Culture.CultureInfo))
-                        ANstartTime = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message39", Culture.CultureInfo))
+                        fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message38", Culture.CultureInfo)
+                        ANstartTime = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message39", Culture.CultureInfo)
                         WriteStatus(msg & " - " & ANstartTime, False)
                         Call StoreDebugInfoFile("Sub: btnStartLogFileAnonymization_Click - Message   : ", fnc_SyncOLrecords.msg, ANstartTime)
                         Exit For
@@ -288,8 +288,8 @@ Partial Public Class frm_LogFileAnonymizer
             fnc_SyncOLrecords.msg = UploadAnonymizedFiles(RuleFilesOnly, LogFileZipName)
 
             afterSend = Now
-            ANstartTime = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message4", Culture.CultureInfo))
-            ANendTime = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message5", Culture.CultureInfo))
+            ANstartTime = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message4", Culture.CultureInfo)
+            ANendTime = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message5", Culture.CultureInfo)
             WriteStatus(msg & " " & ANstartTime & " " & beforeZip & " / " & ANendTime & " " & afterSend, False)
 
             ' Delete the zip files right after the compression is completed
@@ -486,8 +486,8 @@ Partial Public Class frm_LogFileAnonymizer
         End If
 
         If SomethingHasChanged = True Then
-            fnc_SyncOLrecords.msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message45", Culture.CultureInfo))
-            MsgCapt = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message46", Culture.CultureInfo))
+            fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message45", Culture.CultureInfo)
+            MsgCapt = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message46", Culture.CultureInfo)
             'Save the Settings before you exit
             Answer = MsgBox(fnc_SyncOLrecords.msg, MsgBoxStyle.YesNo, MsgCapt)
             If Answer = vbYes Then

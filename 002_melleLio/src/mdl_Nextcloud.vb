@@ -71,7 +71,7 @@ Module mdl_Nextcloud
             Else
                 ' Message44 is read in the language selected in cmbLanguage. With nothing
                 ' selected, ci is Nothing, this lookup throws and the Catch returns False.
-                msg = CType(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message44", ci.CultureInfo), String)
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message44", ci.CultureInfo)
                 WriteStatus(msg, False)  ' Status that the file is too large for the upload
                 StoreDebugInfoFile("Sub: NexcloudNative - Message   : ", msg)
 

@@ -43,7 +43,7 @@ Module mdl_OneDrive
             Else
                 ' With no language selected, ci is Nothing, so this lookup throws and the Catch
                 ' returns False.
-                msg = CType(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message44", ci.CultureInfo), String)
+                msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message44", ci.CultureInfo)
                 WriteStatus(msg, False)  ' Status that the file is too large for the upload
                 StoreDebugInfoFile("Sub: UploadFile_OneDrive - Message   : ", msg)
 

@@ -46,7 +46,7 @@ Module mdl_Dropbox
                 UploadFile_Dropbox = True
             Else
                 ' file is too big!!
-                fnc_SyncOLrecords.msg = CType(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message44", myCultureInfoDisplayItem.CultureInfo), String)
+                fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message44", myCultureInfoDisplayItem.CultureInfo)
                 WriteStatus(fnc_SyncOLrecords.msg, False)
                 StoreDebugInfoFile("Sub: UploadFile_Dropbox - Message   : ", fnc_SyncOLrecords.msg, "", "", "", "")
 
@@ -92,7 +92,7 @@ Module mdl_Email
                 UploadFile_Email = True
             Else
                 ' file is too big!!
-                fnc_SyncOLrecords.msg = CType(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message44", myCultureInfoDisplayItem.CultureInfo), String)
+                fnc_SyncOLrecords.msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_LogFileAnonymizer, "Message44", myCultureInfoDisplayItem.CultureInfo)
                 WriteStatus(fnc_SyncOLrecords.msg, False)
                 StoreDebugInfoFile("Sub: UploadFile_Email - Message   : ", fnc_SyncOLrecords.msg, "", "", "", "")
 
