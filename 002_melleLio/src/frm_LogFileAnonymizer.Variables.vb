@@ -15,7 +15,7 @@ Partial Public Class frm_LogFileAnonymizer
     Inherits Form
 #Region "Variables"
     ''' <summary>
-    ''' Instance of <see cref="cls_ControlCatcher"/> used to capture control-related events or actions.
+    ''' Instance of <see cref="cls_ControlCatcher"/> which exports the texts of the form's controls for translators.
     ''' </summary>
     Private cc As cls_ControlCatcher = New cls_ControlCatcher
 

@@ -14,10 +14,6 @@ Partial Public Class frm_LogFileAnonymizer
 
     'Eigene E-Mail-Klasse laden
 
-    ''' <summary>
-    ''' Addresses is Nothing until assigned and iAddressIndex starts at 0. Indexing before
-    ''' assignment throws, and any index must stay below Addresses.Length.
-    ''' </summary>
     Private Addresses As String()
 
     'Variables to manipulate the button pressed
@@ -25,11 +21,6 @@ Partial Public Class frm_LogFileAnonymizer
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' Every control field is Friend WithEvents, so any class in this assembly can reach it.
-    ''' Assigning a new instance to one of these fields detaches the Handles-bound handlers from the
-    ''' old control and attaches them to the new one.
-    ''' </summary>
     Friend WithEvents chkIgnoreCaseSensitive As CheckBox
     Friend WithEvents btnApplyLanguage As Button
     Friend WithEvents lblLanguage As Label
@@ -49,10 +40,6 @@ Partial Public Class frm_LogFileAnonymizer
     Friend WithEvents lblLogFiles As Label
     Friend WithEvents btnExit As Button
     Friend WithEvents btnAbout As Button
-    ''' <summary>
-    ''' This field has the same name as its type. Inside this class the bare name btAboutBox means
-    ''' the field, so reaching the type needs the qualified name btAbout.btAboutBox.
-    ''' </summary>
     Friend WithEvents btAboutBox As btAboutBox
     Friend WithEvents TabControl1 As TabControl
     Friend WithEvents tbpAnonymizer As TabPage
@@ -73,11 +60,6 @@ Partial Public Class frm_LogFileAnonymizer
     Friend WithEvents btnSaveSettings As Button
     Friend WithEvents picCoffee As PictureBox
     Friend WithEvents lblLicenceMsg As Label
-    ''' <summary>
-    ''' MainMenu and MenuItem are the older Windows Forms menu classes, not MenuStrip and
-    ''' ToolStripMenuItem. Their events and properties differ, so handlers cannot be moved between
-    ''' the two families unchanged.
-    ''' </summary>
     Friend WithEvents conMenu As MainMenu
     Friend WithEvents mnuOptions As MenuItem
     Friend WithEvents mnuCheck4Updates As MenuItem
@@ -98,10 +80,6 @@ Partial Public Class frm_LogFileAnonymizer
     Friend WithEvents btnSave As Button
     Friend WithEvents btnPreview As Button
     Friend WithEvents btnPrint As Button
-    ''' <summary>
-    ''' This chart comes from the System.Windows.Forms.DataVisualization.Charting namespace of the
-    ''' Microsoft Chart Controls.
-    ''' </summary>
     Friend WithEvents Chart1 As DataVisualization.Charting.Chart
     Friend WithEvents picNextStep5 As PictureBox
     Friend WithEvents chkUseReplacementIndexing As CheckBox
@@ -129,10 +107,6 @@ Partial Public Class frm_LogFileAnonymizer
     Friend WithEvents lblHashMethod As Label
     Friend WithEvents cmbHashMethod As ComboBox
     Friend WithEvents grbChart As GroupBox
-    ''' <summary>
-    ''' RadioButtons exclude each other only within the same parent container. These two must share
-    ''' a parent for exactly one to stay checked.
-    ''' </summary>
     Friend WithEvents rdbAnonymizedValues As RadioButton
     Friend WithEvents rdbRealValues As RadioButton
     Friend WithEvents chkZipAnonymizedFiles As CheckBox
@@ -204,15 +178,7 @@ Partial Public Class frm_LogFileAnonymizer
     Friend WithEvents picSpin As PictureBox
     Friend WithEvents picNextStep3 As PictureBox
     Friend WithEvents btnHideApp As Button
-    ''' <summary>
-    ''' A NotifyIcon stays in the notification area until its Visible property is set to False or it
-    ''' is disposed. Exiting without doing either can leave a stale tray icon behind.
-    ''' </summary>
     Friend WithEvents NotifyIcon1 As NotifyIcon
-    ''' <summary>
-    ''' ContextMenu is the older menu class that pairs with NotifyIcon.ContextMenu. A
-    ''' ContextMenuStrip would go through the ContextMenuStrip property instead.
-    ''' </summary>
     Friend WithEvents contextMenu1 As ContextMenu
     Friend WithEvents itemExit As MenuItem
     Friend WithEvents itemShowmelleLio As MenuItem
@@ -298,10 +264,6 @@ Partial Public Class frm_LogFileAnonymizer
     Friend WithEvents PictureBox2 As PictureBox
     Friend WithEvents txtNextcloudFolder As TextBox
     Friend WithEvents lblNextcloudFolder As Label
-    ''' <summary>
-    ''' As with the chart options, these two RadioButtons exclude each other only when they share a
-    ''' parent container.
-    ''' </summary>
     Friend WithEvents rdbNextcloudNFS As RadioButton
     Friend WithEvents rdbNextcloudNative As RadioButton
     Friend WithEvents grpNextcloudNSF As GroupBox
