@@ -27,7 +27,7 @@ Partial Public Class frm_LogFileAnonymizer
         Dim RulesLevelOnly As Boolean
         Dim ExclusionPhrasesOnly As Boolean
         Dim FileCount As Integer
-        Dim zwiage As Object
+        Dim myTaskbar As Object
         Dim iconSpin As System.Drawing.Icon
         Dim iconSync As System.Drawing.Icon
         Dim LogFileZipName As String
@@ -82,12 +82,12 @@ Partial Public Class frm_LogFileAnonymizer
             NotifyIcon1.Icon = My.Resources.anonymous_64_sync
 
             FileCount = Me.clbLogFiles.Items.Count
-            zwiage = Nothing
+            myTaskbar = Nothing
 
             ' running on windows7 or above
             If TaskbarManager.IsPlatformSupported Then
-                zwiage = TaskbarManager.Instance
-                zwiage.SetProgressState(TaskbarProgressBarState.Normal)
+                myTaskbar = TaskbarManager.Instance
+                myTaskbar.SetProgressState(TaskbarProgressBarState.Normal)
             End If
 
             iconSpin = My.Resources.Timer
@@ -107,7 +107,7 @@ Partial Public Class frm_LogFileAnonymizer
 
                 ' running on windows7 or above
                 If TaskbarManager.IsPlatformSupported Then
-                    Call zwiage.SetProgressValue(i, FileCount)
+                    Call myTaskbar.SetProgressValue(i, FileCount)
                 End If
 
                 If fnc_SyncOLrecords.UseSeparateLogMaskingLogic = True Then
@@ -277,7 +277,7 @@ Partial Public Class frm_LogFileAnonymizer
             End If
 
             If TaskbarManager.IsPlatformSupported Then
-                zwiage.SetProgressState(TaskbarProgressBarState.NoProgress)
+                myTaskbar.SetProgressState(TaskbarProgressBarState.NoProgress)
             End If
 
             LogFileZipName = String.Empty

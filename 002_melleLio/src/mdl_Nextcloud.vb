@@ -46,9 +46,9 @@ Module mdl_Nextcloud
             ' The source is fileToUpload as a folder plus targetFile, and the copy keeps that name
             ' inside NextcloudFolder. The copy runs only when CheckFileSizeLimit returns True for
             ' LogFileUploadLimit.
-            Dim OperationBooll As Boolean = ofh.CheckFileSizeLimit(fileToUpload & System.IO.Path.DirectorySeparatorChar & targetFile, LogFileUploadLimit)
+            Dim isFsizeOK As Boolean = ofh.CheckFileSizeLimit(fileToUpload & System.IO.Path.DirectorySeparatorChar & targetFile, LogFileUploadLimit)
 
-            If OperationBooll Then
+            If isFsizeOK Then
                 ' The bar gets no steps in between: it goes from 0 to 100 once the copy returns,
                 ' and the Windows copy dialog shows the progress.
                 pb.Minimum = 0

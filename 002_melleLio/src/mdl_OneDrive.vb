@@ -20,9 +20,9 @@ Module mdl_OneDrive
             ' The source is fileToUpload as a folder plus targetFile, copied under the same name
             ' into oneDriveFolder. The copy runs only when CheckFileSizeLimit returns True for
             ' LogFileUploadLimit.
-            Dim OperationBooll As Boolean = ofh.CheckFileSizeLimit(fileToUpload & System.IO.Path.DirectorySeparatorChar & targetFile, LogFileUploadLimit)
+            Dim isFsizeOK As Boolean = ofh.CheckFileSizeLimit(fileToUpload & System.IO.Path.DirectorySeparatorChar & targetFile, LogFileUploadLimit)
 
-            If OperationBooll Then
+            If isFsizeOK Then
                 pb.Minimum = 0
                 pb.Maximum = 100
                 pb.Value = 0
