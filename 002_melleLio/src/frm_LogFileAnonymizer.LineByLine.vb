@@ -11,7 +11,7 @@ Partial Public Class frm_LogFileAnonymizer
         Dim CultureInfo As cls_CultureInfoDisplayItem = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         Dim sourceFilterPath As String = String.Empty
         Dim ShortFileName As String = String.Empty
-        Dim DummyString As String = String.Empty
+        Dim LogFileSubFolder As String = String.Empty
         Dim FilterLines(400) As String
         Dim ReplacementLines(400) As String
 
@@ -169,11 +169,11 @@ Partial Public Class frm_LogFileAnonymizer
                     ShortFileName = Mid(clbLogFiles.Items(j), InStrRev(clbLogFiles.Items(j), Path.DirectorySeparatorChar) + 1)
 
                     'Create Suffix-Path
-                    DummyString = Replace(clbLogFiles.Items(j), txtLogFileFolder.Text, "")
-                    ' DummyString becomes the subfolder relative to the log folder:
+                    LogFileSubFolder = Replace(clbLogFiles.Items(j), txtLogFileFolder.Text, "")
+                    ' LogFileSubFolder becomes the subfolder relative to the log folder:
                     ' C:\Logs\A\app.log with folder C:\Logs gives \A\, so the output keeps the
                     ' same tree.
-                    DummyString = Replace(DummyString, ShortFileName, "")
+                    LogFileSubFolder = Replace(LogFileSubFolder, ShortFileName, "")
 
                     msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message3", CultureInfo.CultureInfo)
 
@@ -210,7 +210,7 @@ Partial Public Class frm_LogFileAnonymizer
                     ReDim SuchKeyValue(400)
 
                     ZipAnonymizedFileName = DetermineLogFileNameAnonymized(Mid(clbLogFiles.Items(j), InStrRev(clbLogFiles.Items(j), Path.DirectorySeparatorChar) + 1))
-                    ZipAnonymizedFileName = txtAnonymizedLogFileFolder.Text & DummyString & Path.DirectorySeparatorChar & ZipAnonymizedFileName
+                    ZipAnonymizedFileName = txtAnonymizedLogFileFolder.Text & LogFileSubFolder & Path.DirectorySeparatorChar & ZipAnonymizedFileName
 
                     'Determine Replacement-Lines --> how many rows will have to be checked and replaced
                     cntFilterLines = 0
@@ -236,13 +236,13 @@ Partial Public Class frm_LogFileAnonymizer
                     ZipAnonymizedFileName = DetermineLogFileNameAnonymized(Mid(clbLogFiles.Items(j), InStrRev(clbLogFiles.Items(j), Path.DirectorySeparatorChar) + 1))
 
                     'Create Final Anonymized Output Folder if necessary
-                    If Directory.Exists(txtAnonymizedLogFileFolder.Text & DummyString) = False Then
-                        Directory.CreateDirectory(txtAnonymizedLogFileFolder.Text & DummyString)
+                    If Directory.Exists(txtAnonymizedLogFileFolder.Text & LogFileSubFolder) = False Then
+                        Directory.CreateDirectory(txtAnonymizedLogFileFolder.Text & LogFileSubFolder)
                     End If
 
                     'Create FullNameFileNameWithPathAnonymized 
                     'This name will be used to save the final anonymized log-file
-                    ZipAnonymizedFileName = txtAnonymizedLogFileFolder.Text & DummyString & Path.DirectorySeparatorChar & ZipAnonymizedFileName
+                    ZipAnonymizedFileName = txtAnonymizedLogFileFolder.Text & LogFileSubFolder & Path.DirectorySeparatorChar & ZipAnonymizedFileName
 
                     ' The second pass cannot write to the file it is reading, so the cleaned lines
                     ' go to this .tmp file, which then replaces the first-pass output.
