@@ -297,14 +297,14 @@ Module mdl_OLFolderSync
                         Dim opts As RegexOptions = Nothing
                         ' opts starts at zero, and each checked box ORs in its flag. An unchecked
                         ' box adds None, so it changes nothing.
-                        opts = DirectCast((opts Or (If(.chkCompiled.Checked, System.Text.RegularExpressions.RegexOptions.Compiled, RegexOptions.None))), RegexOptions)
-                        opts = DirectCast((opts Or (If(.chkECMAScript.Checked, System.Text.RegularExpressions.RegexOptions.ECMAScript, RegexOptions.None))), RegexOptions)
-                        opts = DirectCast((opts Or (If(.chkExplicit.Checked, System.Text.RegularExpressions.RegexOptions.ExplicitCapture, RegexOptions.None))), RegexOptions)
-                        opts = DirectCast((opts Or (If(.chkIgnoreCase.Checked, System.Text.RegularExpressions.RegexOptions.IgnoreCase, RegexOptions.None))), RegexOptions)
-                        opts = DirectCast((opts Or (If(.chkIgnoreWhiteSace.Checked, System.Text.RegularExpressions.RegexOptions.IgnorePatternWhitespace, RegexOptions.None))), RegexOptions)
-                        opts = DirectCast((opts Or (If(.chkMultiline.Checked, System.Text.RegularExpressions.RegexOptions.Multiline, RegexOptions.None))), RegexOptions)
-                        opts = DirectCast((opts Or (If(.chkRightToLeft.Checked, System.Text.RegularExpressions.RegexOptions.RightToLeft, RegexOptions.None))), RegexOptions)
-                        opts = DirectCast((opts Or (If(.chkSingleLine.Checked, System.Text.RegularExpressions.RegexOptions.Singleline, RegexOptions.None))), RegexOptions)
+                        opts = opts Or (If(.chkCompiled.Checked, RegexOptions.Compiled, RegexOptions.None))
+                        opts = opts Or (If(.chkECMAScript.Checked, RegexOptions.ECMAScript, RegexOptions.None))
+                        opts = opts Or (If(.chkExplicit.Checked, RegexOptions.ExplicitCapture, RegexOptions.None))
+                        opts = opts Or (If(.chkIgnoreCase.Checked, RegexOptions.IgnoreCase, RegexOptions.None))
+                        opts = opts Or (If(.chkIgnoreWhiteSace.Checked, RegexOptions.IgnorePatternWhitespace, RegexOptions.None))
+                        opts = opts Or (If(.chkMultiline.Checked, RegexOptions.Multiline, RegexOptions.None))
+                        opts = opts Or (If(.chkRightToLeft.Checked, RegexOptions.RightToLeft, RegexOptions.None))
+                        opts = opts Or (If(.chkSingleLine.Checked, RegexOptions.Singleline, RegexOptions.None))
 
                         ' The replacement text serves as both the class name and the namespace of
                         ' the compilation info, and the class is always made public.
