@@ -32,7 +32,7 @@ Public Class frm_RegexLibraryBuilder
     '' <remarks></remarks>
     '###################################################################################################################################################################################################################
     Private Sub RegexLibraryBuilderForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Dim cControlCarier As New cls_SelfmadeClass
+        Dim cSelf As New cls_SelfmadeClass
         Dim myCC As New cls_ControlCatcher
 
         Try
@@ -107,9 +107,9 @@ Public Class frm_RegexLibraryBuilder
             Dim i As Int16
             ' Each lookup leaves its value in SuchKeyValue(1). The value is read right after each
             ' call because the same array is reused for the next key.
-            cControlCarier.SucheKeyInSYSDirect("General", "RuleFilesFolder", fnc_SyncOLrecords.SuchKeyValue, fnc_SyncOLrecords.IniFileName)
+            cSelf.SucheKeyInSYSDirect("General", "RuleFilesFolder", fnc_SyncOLrecords.SuchKeyValue, fnc_SyncOLrecords.IniFileName)
             fnc_SyncOLrecords.RuleFilesFolder = RemoveAppPath(fnc_SyncOLrecords.SuchKeyValue(1))
-            cControlCarier.SucheKeyInSYSDirect("General", "UseVisualFormResizer", fnc_SyncOLrecords.SuchKeyValue, fnc_SyncOLrecords.IniFileName)
+            cSelf.SucheKeyInSYSDirect("General", "UseVisualFormResizer", fnc_SyncOLrecords.SuchKeyValue, fnc_SyncOLrecords.IniFileName)
             ' Implicit String-to-Boolean conversion: "True", "False" or a number work. Any other
             ' text throws InvalidCastException and ends Load in the Catch.
             fnc_SyncOLrecords.UseVisualFormResizer = fnc_SyncOLrecords.SuchKeyValue(1)
@@ -186,16 +186,16 @@ Public Class frm_RegexLibraryBuilder
     '' <remarks></remarks>
     '###################################################################################################################################################################################################################
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        Dim cControlCarier As New cls_SelfmadeClass
+        Dim cSelf As New cls_SelfmadeClass
         Dim RegexNameFilter As String
         Dim NamespaceFilter As String
 
         Dim selLanguage As cls_CultureInfoDisplayItem = cmbLanguage.SelectedItem
 
         ' The filters are re-read from the INI on every Add, so INI edits apply without a restart.
-        cControlCarier.SucheKeyInSYSDirect("RegexLib", "RegexNameFilter", fnc_SyncOLrecords.SuchKeyValue, fnc_SyncOLrecords.IniFileName)
+        cSelf.SucheKeyInSYSDirect("RegexLib", "RegexNameFilter", fnc_SyncOLrecords.SuchKeyValue, fnc_SyncOLrecords.IniFileName)
         RegexNameFilter = fnc_SyncOLrecords.SuchKeyValue(1)
-        cControlCarier.SucheKeyInSYSDirect("RegexLib", "NamespaceFilter", fnc_SyncOLrecords.SuchKeyValue, fnc_SyncOLrecords.IniFileName)
+        cSelf.SucheKeyInSYSDirect("RegexLib", "NamespaceFilter", fnc_SyncOLrecords.SuchKeyValue, fnc_SyncOLrecords.IniFileName)
         NamespaceFilter = fnc_SyncOLrecords.SuchKeyValue(1)
 
         ' Checks run in order: pattern present, name present, name filter, namespace present,
