@@ -91,8 +91,8 @@ Friend Class Systeem
     Private Structure SYSTEM_INFO
        Dim dwOemID As Integer
        Dim dwPageSize as Integer
-       Dim lpMinimumApplNameicationAddress as Integer
-       Dim lpMaximumApplNameicationAddress as Integer
+       Dim lpMinimumApplicationAddress as Integer
+       Dim lpMaximumApplicationAddress as Integer
        Dim dwActiveProcessorMask as Integer
        Dim dwNumberOfProcessors as Integer
        Dim dwProcessorType as Integer
