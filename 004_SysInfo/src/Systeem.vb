@@ -492,10 +492,10 @@ handler:
         Dim VolumeNameBuffer As New System.Text.StringBuilder(261)
         Dim FileSystemNameBuffer As New System.Text.StringBuilder(261)
 
-        Dim lastErrorCode As UInt32 = GetVolumeInformation(FolderPathRoot, VolumeNameBuffer, VolumeNameBuffer.Capacity, VolumeSerialNumber2, MaxComponentLength, FileSystemFlags, FileSystemNameBuffer, FileSystemNameBuffer.Capacity)
+        Dim apiResult As UInt32 = GetVolumeInformation(FolderPathRoot, VolumeNameBuffer, VolumeNameBuffer.Capacity, VolumeSerialNumber2, MaxComponentLength, FileSystemFlags, FileSystemNameBuffer, FileSystemNameBuffer.Capacity)
         ' GetVolumeInformation returns zero on failure. The error code is read right after the
         ' call and raised as a Win32Exception.
-        If lastErrorCode = 0 Then
+        If apiResult = 0 Then
             Throw New Win32Exception(Err.LastDllError)
         Else
             VolumeName = VolumeNameBuffer.ToString
@@ -503,11 +503,11 @@ handler:
 
             ' The first group holds the upper 16 bits and the second the lower 16 bits. For
             ' example, &H1234ABCD becomes "1234-ABCD".
-            Dim serialNumberLowWord As Integer = VolumeSerialNumber2 \ 65536
-            Dim serialNumberHighWord As Integer = VolumeSerialNumber2 - (serialNumberLowWord * 65536)
+            Dim serialNumberHighWord As Integer = VolumeSerialNumber2 \ 65536
+            Dim serialNumberLowWord As Integer = VolumeSerialNumber2 - (serialNumberHighWord * 65536)
 
-            VolumeSerialNumber = Hex(serialNumberLowWord).PadLeft(4, "0"c) & "-" & Hex(serialNumberHighWord).PadLeft(4, "0"c)
-            Return lastErrorCode
+            VolumeSerialNumber = Hex(serialNumberHighWord).PadLeft(4, "0"c) & "-" & Hex(serialNumberLowWord).PadLeft(4, "0"c)
+            Return apiResult
         End If
     End Function
 
