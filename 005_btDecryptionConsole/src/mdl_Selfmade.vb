@@ -288,10 +288,8 @@ Module mdl_Selfmade
             AppPfad = Right(AppPfad, AppPfad.Length - Right(AppPfad, InStr(AppPfad, "AppData.Path") + 11).Length)
             AppPfad = AppDataPath & AppPfad
         End If
-        Dim sReturn As String
-        sReturn = AppPfad
         StoreDebugInfoFile("Function:  RemoveAppPath - ", "App path: " & AppPfad)
-        Return sReturn
+        Return AppPfad
     End Function
     Public Sub RemoveValue(ByVal ApplicationName As String)
         Try
