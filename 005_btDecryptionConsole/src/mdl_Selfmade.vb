@@ -101,7 +101,7 @@ Module mdl_Selfmade
 
             Return i
         Else
-            Return (Nothing)
+            Return 0
         End If
 
     End Function
