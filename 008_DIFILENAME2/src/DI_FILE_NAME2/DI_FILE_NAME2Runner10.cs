@@ -23,7 +23,7 @@ namespace DI_FILE_NAME2 {
             int trackPos = this.runtrackpos;
             int[] stack = this.runstack;
             int stackPos = this.runstackpos;
-            int steps = 0;
+            int charsChecked = 0;
             int remaining;
             int available;
             int capnum;
@@ -47,8 +47,8 @@ namespace DI_FILE_NAME2 {
                         break;
                     }
                     pos++;
-                    steps++;
-                    if (steps % 2000 == 0) {
+                    charsChecked++;
+                    if (charsChecked % 2000 == 0) {
                         CheckTimeout();
                     }
                     if (!CharInClass(text[pos - 1], NameClass)) {
@@ -59,8 +59,8 @@ namespace DI_FILE_NAME2 {
                     remaining = (available = textEnd - pos) + 1;
                     while (--remaining > 0) {
                         char ch = text[pos++];
-                        steps++;
-                        if (steps % 2000 == 0) {
+                        charsChecked++;
+                        if (charsChecked % 2000 == 0) {
                             CheckTimeout();
                         }
                         if (!CharInClass(ch, NameClass)) {
