@@ -1,7 +1,5 @@
 using System;
 using System.Text.RegularExpressions;
-using System.Resources;
-using System.Linq;
 
 namespace MailRejectLog
 {
