@@ -1,9 +1,6 @@
-using System;
-
 namespace CATEGORY_LIST
 {
     using System;
-    using System.Security.Permissions;
     using System.Text.RegularExpressions;
 
     /// <summary>

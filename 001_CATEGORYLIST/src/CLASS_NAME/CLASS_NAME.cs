@@ -1,9 +1,6 @@
-using System;
-
 namespace CLASS_NAME
 {
     using System;
-    using System.Security.Permissions;
     using System.Text.RegularExpressions;
 
     /// <summary>

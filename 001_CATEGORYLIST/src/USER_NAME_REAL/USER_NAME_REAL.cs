@@ -1,9 +1,6 @@
-using System;
-
 namespace USER_NAME_REAL
 {
     using System;
-    using System.Security.Permissions;
     using System.Text.RegularExpressions;
 
     /// <summary>
