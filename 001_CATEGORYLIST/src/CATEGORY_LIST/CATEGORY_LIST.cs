@@ -65,8 +65,8 @@ namespace CATEGORY_LIST
             int runtextend;
             int runtextbeg;
             
-            int tempInt;
-            int tempNum;
+            int count;
+            int mark;
             int charCounter = 0;
             int step = StepStart;
             
@@ -139,30 +139,30 @@ namespace CATEGORY_LIST
                         }
                         pos = (pos + 1);
                         CheckTimeout();
-                        tempInt = 0;
+                        count = 0;
                         // Greedy scan of the remaining digits, with CheckTimeout called every 2000
                         // characters.
-                        while (pos + tempInt < runtextend)
+                        while (pos + count < runtextend)
                         {
-                            char tempCharacter = runtext[pos + tempInt];
+                            char ch = runtext[pos + count];
                             charCounter++;
                             if (charCounter % 2000 == 0)
                             {
                                 CheckTimeout();
                             }
-                            if (!System.Text.RegularExpressions.RegexRunner.CharInClass(tempCharacter, "\0\0\u0001\t"))
+                            if (!System.Text.RegularExpressions.RegexRunner.CharInClass(ch, "\0\0\u0001\t"))
                             {
                                 break;
                             }
-                            tempInt++;
+                            count++;
                         }
-                        pos = (pos + tempInt);
-                        if (tempInt > 0)
+                        pos = (pos + count);
+                        if (count > 0)
                         {
                             // Gives back digits one at a time on backtracking. The anchor after
                             // them cannot succeed on a shorter run, so in practice this only
                             // unwinds the frames.
-                            runtrack[--runtrackpos] = (tempInt - 1);
+                            runtrack[--runtrackpos] = (count - 1);
                             runtrack[--runtrackpos] = (pos - 1);
                             runtrack[--runtrackpos] = 2;
                         }
@@ -183,17 +183,17 @@ namespace CATEGORY_LIST
                         CheckTimeout();
                         
                         // Capturemark
-                        tempNum = runstack[runstackpos++];
+                        mark = runstack[runstackpos++];
                         // Group 1 and group 0 both span the whole route.
-                        Capture(1, tempNum, pos);
-                        runtrack[--runtrackpos] = tempNum;
+                        Capture(1, mark, pos);
+                        runtrack[--runtrackpos] = mark;
                         runtrack[--runtrackpos] = 3;
                         CheckTimeout();
                         
                         // Capturemark
-                        tempNum = runstack[runstackpos++];
-                        Capture(0, tempNum, pos);
-                        runtrack[--runtrackpos] = tempNum;
+                        mark = runstack[runstackpos++];
+                        Capture(0, mark, pos);
+                        runtrack[--runtrackpos] = mark;
                         runtrack[--runtrackpos] = 3;
                         step = StepDone;
                         continue;
@@ -222,10 +222,10 @@ namespace CATEGORY_LIST
                             case 2:
                                 CheckTimeout();
                                 pos = runtrack[runtrackpos++];
-                                tempInt = runtrack[runtrackpos++];
-                                if ((tempInt > 0))
+                                count = runtrack[runtrackpos++];
+                                if ((count > 0))
                                 {
-                                    runtrack[--runtrackpos] = (tempInt - 1);
+                                    runtrack[--runtrackpos] = (count - 1);
                                     runtrack[--runtrackpos] = (pos - 1);
                                     runtrack[--runtrackpos] = 2;
                                 }

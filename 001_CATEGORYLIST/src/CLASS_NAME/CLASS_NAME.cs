@@ -78,7 +78,7 @@ namespace CLASS_NAME
             string runtext;
             int runtextend;
             
-            int tempNum;
+            int mark;
             int step = StepStart;
             
             // Save all fields into locals, so that branching may avoid accessing memory as often:
@@ -249,11 +249,11 @@ namespace CLASS_NAME
                         CheckTimeout();
                         
                         // Capturemark
-                        tempNum = runstack[runstackpos++];
+                        mark = runstack[runstackpos++];
                         // Group 1 covers only the library word. Example: in "org.apache.http." it
                         // is "apache".
-                        Capture(1, tempNum, pos);
-                        runtrack[--runtrackpos] = tempNum;
+                        Capture(1, mark, pos);
+                        runtrack[--runtrackpos] = mark;
                         runtrack[--runtrackpos] = 8;
                         CheckTimeout();
                         
@@ -338,9 +338,9 @@ namespace CLASS_NAME
                         CheckTimeout();
                         
                         // Capturemark
-                        tempNum = runstack[runstackpos++];
-                        Capture(0, tempNum, pos);
-                        runtrack[--runtrackpos] = tempNum;
+                        mark = runstack[runstackpos++];
+                        Capture(0, mark, pos);
+                        runtrack[--runtrackpos] = mark;
                         runtrack[--runtrackpos] = 8;
                         step = StepDone;
                         continue;

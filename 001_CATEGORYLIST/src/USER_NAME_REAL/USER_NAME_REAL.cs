@@ -90,8 +90,8 @@ namespace USER_NAME_REAL
             string runtext;
             int runtextend;
             
-            int tempInt;
-            int tempNum;
+            int count;
+            int mark;
             int charCounter = 0;
             int step = StepStart;
             
@@ -144,11 +144,11 @@ namespace USER_NAME_REAL
                         // Greedy run of further '[' characters. The frame stores count-1 and
                         // pos-1, so each backtrack gives back one character. Example: with "[[["
                         // the first pass consumes all three, and a retry tries two.
-                        tempInt = CountRun(runtext, pos, runtextend, '[');
-                        pos = (pos + tempInt);
-                        if (tempInt > 0)
+                        count = CountRun(runtext, pos, runtextend, '[');
+                        pos = (pos + count);
+                        if (count > 0)
                         {
-                            runtrack[--runtrackpos] = (tempInt - 1);
+                            runtrack[--runtrackpos] = (count - 1);
                             runtrack[--runtrackpos] = (pos - 1);
                             runtrack[--runtrackpos] = 3;
                         }
@@ -174,11 +174,11 @@ namespace USER_NAME_REAL
                         }
                         pos = (pos + 1);
                         CheckTimeout();
-                        tempInt = CountRun(runtext, pos, runtextend, 'p');
-                        pos = (pos + tempInt);
-                        if (tempInt > 0)
+                        count = CountRun(runtext, pos, runtextend, 'p');
+                        pos = (pos + count);
+                        if (count > 0)
                         {
-                            runtrack[--runtrackpos] = (tempInt - 1);
+                            runtrack[--runtrackpos] = (count - 1);
                             runtrack[--runtrackpos] = (pos - 1);
                             runtrack[--runtrackpos] = 4;
                         }
@@ -213,21 +213,21 @@ namespace USER_NAME_REAL
                         CheckTimeout();
                         
                         // Capturemark
-                        tempNum = runstack[runstackpos++];
+                        mark = runstack[runstackpos++];
                         // Each repetition overwrites group 1, so after "[pp123456654321]" the
                         // group holds the last six digits.
-                        Capture(1, tempNum, pos);
-                        runtrack[--runtrackpos] = tempNum;
+                        Capture(1, mark, pos);
+                        runtrack[--runtrackpos] = mark;
                         runtrack[--runtrackpos] = 5;
                         CheckTimeout();
                         
                         // Nullmark
-                        tempNum = runstack[runstackpos++];
-                        runtrack[--runtrackpos] = tempNum;
+                        mark = runstack[runstackpos++];
+                        runtrack[--runtrackpos] = mark;
                         // Repeat only if this pass consumed characters; an empty pass would loop
                         // forever. Six digits always advance the position, so this branch is the
                         // normal path.
-                        if ((tempNum != pos))
+                        if ((mark != pos))
                         {
                             runtrack[--runtrackpos] = pos;
                             runstack[--runstackpos] = pos;
@@ -287,11 +287,11 @@ namespace USER_NAME_REAL
                         }
                         pos = (pos + 1);
                         CheckTimeout();
-                        tempInt = CountRun(runtext, pos, runtextend, 'p');
-                        pos = (pos + tempInt);
-                        if (tempInt > 0)
+                        count = CountRun(runtext, pos, runtextend, 'p');
+                        pos = (pos + count);
+                        if (count > 0)
                         {
-                            runtrack[--runtrackpos] = (tempInt - 1);
+                            runtrack[--runtrackpos] = (count - 1);
                             runtrack[--runtrackpos] = (pos - 1);
                             runtrack[--runtrackpos] = 10;
                         }
@@ -317,11 +317,11 @@ namespace USER_NAME_REAL
                         CheckTimeout();
                         
                         // Capturemark
-                        tempNum = runstack[runstackpos++];
+                        mark = runstack[runstackpos++];
                         // This alternative has no repeat loop, so group 2 holds exactly the first
                         // six digits after the p's.
-                        Capture(2, tempNum, pos);
-                        runtrack[--runtrackpos] = tempNum;
+                        Capture(2, mark, pos);
+                        runtrack[--runtrackpos] = mark;
                         runtrack[--runtrackpos] = 5;
                         CheckTimeout();
                         if ((pos >= runtextend
@@ -348,11 +348,11 @@ namespace USER_NAME_REAL
                         }
                         pos = (pos + 1);
                         CheckTimeout();
-                        tempInt = CountRun(runtext, pos, runtextend, '"');
-                        pos = (pos + tempInt);
-                        if (tempInt > 0)
+                        count = CountRun(runtext, pos, runtextend, '"');
+                        pos = (pos + count);
+                        if (count > 0)
                         {
-                            runtrack[--runtrackpos] = (tempInt - 1);
+                            runtrack[--runtrackpos] = (count - 1);
                             runtrack[--runtrackpos] = (pos - 1);
                             runtrack[--runtrackpos] = 11;
                         }
@@ -378,11 +378,11 @@ namespace USER_NAME_REAL
                         }
                         pos = (pos + 1);
                         CheckTimeout();
-                        tempInt = CountRun(runtext, pos, runtextend, 'p');
-                        pos = (pos + tempInt);
-                        if (tempInt > 0)
+                        count = CountRun(runtext, pos, runtextend, 'p');
+                        pos = (pos + count);
+                        if (count > 0)
                         {
-                            runtrack[--runtrackpos] = (tempInt - 1);
+                            runtrack[--runtrackpos] = (count - 1);
                             runtrack[--runtrackpos] = (pos - 1);
                             runtrack[--runtrackpos] = 12;
                         }
@@ -417,17 +417,17 @@ namespace USER_NAME_REAL
                         CheckTimeout();
                         
                         // Capturemark
-                        tempNum = runstack[runstackpos++];
+                        mark = runstack[runstackpos++];
                         // Like group 1, group 3 keeps the last repetition.
-                        Capture(3, tempNum, pos);
-                        runtrack[--runtrackpos] = tempNum;
+                        Capture(3, mark, pos);
+                        runtrack[--runtrackpos] = mark;
                         runtrack[--runtrackpos] = 5;
                         CheckTimeout();
                         
                         // Nullmark
-                        tempNum = runstack[runstackpos++];
-                        runtrack[--runtrackpos] = tempNum;
-                        if ((tempNum != pos))
+                        mark = runstack[runstackpos++];
+                        runtrack[--runtrackpos] = mark;
+                        if ((mark != pos))
                         {
                             runtrack[--runtrackpos] = pos;
                             runstack[--runstackpos] = pos;
@@ -462,11 +462,11 @@ namespace USER_NAME_REAL
                         CheckTimeout();
                         
                         // Capturemark
-                        tempNum = runstack[runstackpos++];
+                        mark = runstack[runstackpos++];
                         // Group 0 spans from the outer Setmark position to the end of whichever
                         // alternative succeeded.
-                        Capture(0, tempNum, pos);
-                        runtrack[--runtrackpos] = tempNum;
+                        Capture(0, mark, pos);
+                        runtrack[--runtrackpos] = mark;
                         runtrack[--runtrackpos] = 5;
                         step = StepDone;
                         continue;
@@ -503,13 +503,13 @@ namespace USER_NAME_REAL
                             case 3:
                                 CheckTimeout();
                                 pos = runtrack[runtrackpos++];
-                                tempInt = runtrack[runtrackpos++];
+                                count = runtrack[runtrackpos++];
                                 // Retry with one fewer repeated character. When the count reaches
                                 // 0, no new frame is pushed and the next backtrack falls further
                                 // back.
-                                if ((tempInt > 0))
+                                if ((count > 0))
                                 {
-                                    runtrack[--runtrackpos] = (tempInt - 1);
+                                    runtrack[--runtrackpos] = (count - 1);
                                     runtrack[--runtrackpos] = (pos - 1);
                                     runtrack[--runtrackpos] = 3;
                                 }
@@ -518,10 +518,10 @@ namespace USER_NAME_REAL
                             case 4:
                                 CheckTimeout();
                                 pos = runtrack[runtrackpos++];
-                                tempInt = runtrack[runtrackpos++];
-                                if ((tempInt > 0))
+                                count = runtrack[runtrackpos++];
+                                if ((count > 0))
                                 {
-                                    runtrack[--runtrackpos] = (tempInt - 1);
+                                    runtrack[--runtrackpos] = (count - 1);
                                     runtrack[--runtrackpos] = (pos - 1);
                                     runtrack[--runtrackpos] = 4;
                                 }
@@ -558,10 +558,10 @@ namespace USER_NAME_REAL
                             case 10:
                                 CheckTimeout();
                                 pos = runtrack[runtrackpos++];
-                                tempInt = runtrack[runtrackpos++];
-                                if ((tempInt > 0))
+                                count = runtrack[runtrackpos++];
+                                if ((count > 0))
                                 {
-                                    runtrack[--runtrackpos] = (tempInt - 1);
+                                    runtrack[--runtrackpos] = (count - 1);
                                     runtrack[--runtrackpos] = (pos - 1);
                                     runtrack[--runtrackpos] = 10;
                                 }
@@ -570,10 +570,10 @@ namespace USER_NAME_REAL
                             case 11:
                                 CheckTimeout();
                                 pos = runtrack[runtrackpos++];
-                                tempInt = runtrack[runtrackpos++];
-                                if ((tempInt > 0))
+                                count = runtrack[runtrackpos++];
+                                if ((count > 0))
                                 {
-                                    runtrack[--runtrackpos] = (tempInt - 1);
+                                    runtrack[--runtrackpos] = (count - 1);
                                     runtrack[--runtrackpos] = (pos - 1);
                                     runtrack[--runtrackpos] = 11;
                                 }
@@ -582,10 +582,10 @@ namespace USER_NAME_REAL
                             case 12:
                                 CheckTimeout();
                                 pos = runtrack[runtrackpos++];
-                                tempInt = runtrack[runtrackpos++];
-                                if ((tempInt > 0))
+                                count = runtrack[runtrackpos++];
+                                if ((count > 0))
                                 {
-                                    runtrack[--runtrackpos] = (tempInt - 1);
+                                    runtrack[--runtrackpos] = (count - 1);
                                     runtrack[--runtrackpos] = (pos - 1);
                                     runtrack[--runtrackpos] = 12;
                                 }
@@ -634,7 +634,7 @@ namespace USER_NAME_REAL
         private bool MatchDigits(string text, int pos, int count, ref int charCounter) {
             for (int i = pos; i < pos + count; i++)
             {
-                char tempCharacter = text[i];
+                char ch = text[i];
                 charCounter++;
                 // CheckTimeout is called every 2000 characters to keep its cost low on long
                 // inputs.
@@ -642,7 +642,7 @@ namespace USER_NAME_REAL
                 {
                     CheckTimeout();
                 }
-                if (!System.Text.RegularExpressions.RegexRunner.CharInClass(tempCharacter, "\0\u0002\00:"))
+                if (!System.Text.RegularExpressions.RegexRunner.CharInClass(ch, "\0\u0002\00:"))
                 {
                     return false;
                 }
