@@ -54,7 +54,7 @@ namespace CUSTOMER_SHORT {
                     CheckTimeout();
                     if (textpos_local < textend && RegexRunner.CharInClass(runtext_local[textpos_local++], "\0\u0004\0EFef")) {
                       CheckTimeout();
-                      // The trailing \b, then a final \s at line 762. A name at the very end of
+                      // The trailing \b, then a final \s. A name at the very end of
                       // the text fails because there is nothing left to consume.
                       if (IsBoundary(textpos_local, textbeg, textend)) {
                         CheckTimeout();
